@@ -1,5 +1,7 @@
 Module Module1
-    Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
+    Public Sub Sleep(ByVal dwMilliseconds As Integer)
+        System.Threading.Thread.Sleep(dwMilliseconds)
+    End Sub
 
     'Programm-Informationen
     Public FontNames(5) As String
@@ -36,6 +38,7 @@ Module Module1
     Public PfadVorlagen As String
     Public PfadBilder As String
     Public PfadDateien As String
+    Public Satzzeichen As String
     '
     ' Neue Datei speichern
     '
@@ -208,6 +211,71 @@ Module Module1
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, _
             frmMain.Text)
+        End Try
+    End Sub
+
+    '
+    ' Konfigurationsdaten lesen (Gegenstück zu WriteIni)
+    '
+    Public Sub ReadIni()
+        Dim Zeile As String
+        Dim Pos As Integer
+        Dim Wert As String
+
+        Try
+            For Each Zeile In IO.File.ReadAllLines(System.Environment.GetFolderPath _
+               (Environment.SpecialFolder.LocalApplicationData) & "\BookME\BookME4.cfg")
+                Pos = InStr(Zeile, "]=")
+                If Strings.Left(Zeile, 1) = "[" And Pos > 0 Then
+                    Wert = Mid(Zeile, Pos + 2)
+                    Select Case Mid(Zeile, 2, Pos - 2)
+                        Case "Kapitelvorlage" : Kapitelvorlage = Wert
+                        Case "Dokumentenvorlage" : Dokumentenvorlage = Wert
+                        Case "PfadVorlagen" : PfadVorlagen = Wert
+                        Case "PfadDateien" : PfadDateien = Wert
+                        Case "PfadBilder" : PfadBilder = Wert
+                        Case "PgmUpdate" : PgmUpdate = Val(Wert)
+                        Case "Lesezeichen" : Lesezeichen = Val(Wert)
+                        Case "ShowAtStartup" : ShowAtStartup = Val(Wert)
+                        Case "Autor" : Autor = Wert
+                        Case "Minuten" : Minuten = Wert
+                        Case "Standardschrift" : Standardschrift = Wert
+                        Case "AutoLaden" : AutoLaden = Val(Wert)
+                        Case "AutoDatei" : AutoDatei = Wert
+                        Case "MainLeft" : frmMain.Left = Val(Wert)
+                        Case "MainTop" : frmMain.Top = Val(Wert)
+                        Case "MainWidth" : frmMain.Width = Val(Wert)
+                        Case "MainHeight" : frmMain.Height = Val(Wert)
+                    End Select
+                End If
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, _
+            frmMain.Text)
+        End Try
+    End Sub
+
+    '
+    ' Nach einer neueren Programmversion auf der Web-Seite suchen
+    '
+    Public Sub VersionPruefen()
+        Dim Anfrage As System.Net.HttpWebRequest
+        Dim Neu As Version
+
+        ' Ohne Verbindung oder bei unlesbarer Antwort wird nichts gemeldet.
+        Try
+            Anfrage = System.Net.WebRequest.Create("http://" & WebAdresse & "/version.txt")
+            Anfrage.Timeout = 5000
+            Using Antwort As System.Net.WebResponse = Anfrage.GetResponse()
+                Using Leser As New IO.StreamReader(Antwort.GetResponseStream())
+                    Neu = New Version(Trim(Leser.ReadLine()))
+                End Using
+            End Using
+            If Neu > My.Application.Info.Version Then
+                MsgBox("Eine neue Version von BookME (" & Neu.ToString & ") ist verfügbar." & vbCr & vbCr & _
+                       "Sie finden sie unter " & WebAdresse & ".", MsgBoxStyle.Information, "Programm-Update")
+            End If
+        Catch ex As Exception
         End Try
     End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class frmMain
     ''' Visited node names for back and forward, indexes 0 to TreeCtr. TreeSelect is the current
     ''' position.
     ''' </summary>
-    Private TreeMarks() As String
+    Private TreeMarks(19) As String
     Private TreeCtr As Short
     Private TreeSelect As Short
     ''' <summary>

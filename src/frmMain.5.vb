@@ -196,9 +196,9 @@ Partial Public Class frmMain
             ' Standardschrift is read by position. The first character is the font size and the
             ' last character is an index into FontNames, so both are single digits. Example: size
             ' 3 and index 2 give <basefont size="3" face="FontNames(2)">.
-            Zahl = Left(Standardschrift, 1)
+            Zahl = Strings.Left(Standardschrift, 1)
             Zahl = "<basefont size=""" & Zahl & """ face=""" & _
-                   FontNames(Val(Right(Standardschrift, 1))) & """>"
+                   FontNames(Val(Strings.Right(Standardschrift, 1))) & """>"
             Sig = Replace(Sig, "[Standardschrift]", Zahl)
             Sig = Replace(Sig, "[PgmPfad]", My.Application.Info.DirectoryPath)
             AxDHTMLEdit1.DocumentHTML = Sig 'Lädt Importtext in Editor

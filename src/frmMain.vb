@@ -52,4 +52,43 @@ Partial Public Class frmMain
     Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ImportierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExportierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+    ''' <summary>
+    ''' Set by DocumentComplete; the font combos run editor commands only after the first page.
+    ''' </summary>
+    Private DHTMLEditInitialized As Boolean
+    ''' <summary>
+    ''' The splitter width read from a .bme file, divided by 14.
+    ''' </summary>
+    Private PanelBreite As Integer
+    ''' <summary>
+    ''' ToolStrip3's button names and their editor commands, filled by InitToolbarTable.
+    ''' </summary>
+    Private buttonNames(12) As String
+    Private buttonCmds(12) As DHTMLEDLib.DHTMLEDITCMDID
+
+    ''' <summary>
+    ''' Whole-word test of the tree search: the characters before and after the match at position
+    ''' Pos (1-based) with length Länge are in Satzzeichen or are the ends of the text.
+    ''' </summary>
+    Private Function Checkit(ByVal Text As String, ByVal Pos As Integer, ByVal Länge As Integer) As Boolean
+        If Pos > 1 Then
+            If InStr(Satzzeichen, Mid(Text, Pos - 1, 1)) = 0 Then Return False
+        End If
+        If Pos + Länge <= Len(Text) Then
+            If InStr(Satzzeichen, Mid(Text, Pos + Länge, 1)) = 0 Then Return False
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Shows the page of the selected search hit: its tree node is selected, so AfterSelect loads
+    ''' the page and sets RTextPtr.
+    ''' </summary>
+    Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
+        Dim Treffer() As TreeNode
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        Treffer = TreeView1.Nodes.Find(ListView1.SelectedItems(0).Name, True)
+        If UBound(Treffer) > -1 Then TreeView1.SelectedNode = Treffer(0)
+    End Sub
 End Class
