@@ -324,7 +324,7 @@ Namespace AxDHTMLEDLib
                         Using d As New OpenFileDialog
                             d.Filter = "Bilder (*.gif;*.jpg;*.jpeg;*.png;*.bmp)|*.gif;*.jpg;*.jpeg;*.png;*.bmp|Alle Dateien (*.*)|*.*"
                             If d.ShowDialog() <> DialogResult.OK Then Return Nothing
-                            Bild = d.FileName
+                            Bild = d.FileName.Replace("/", "\")
                         End Using
                     End If
                     Ersetze(s, en, "<img src=""" & Bild & """>")
@@ -348,10 +348,9 @@ Namespace AxDHTMLEDLib
             Return Nothing
         End Function
 
+        ''' <summary>Wraps the selection in tags; without a selection the page stays as it is.</summary>
         Private Sub Umschliesse(ByVal Anfang As String, ByVal Schluss As String)
-            Dim s = SelStart
-            Ersetze(s, SelEnde, Anfang & Quelle.SelectedText & Schluss)
-            If Quelle.SelectionLength = Anfang.Length + Schluss.Length Then Markiere(s + Anfang.Length, s + Anfang.Length)
+            If Quelle.SelectionLength > 0 Then Ersetze(SelStart, SelEnde, Anfang & Quelle.SelectedText & Schluss)
         End Sub
 
         Private Sub Wechsle(ByVal Von As Stack(Of String), ByVal Nach As Stack(Of String))
@@ -585,8 +584,16 @@ Namespace AxDHTMLEDLib
             End Get
         End Property
 
+        ''' <summary>A selection of all of an inline element's content takes in the element's tags.</summary>
         Public Function createRange() As TextBereich
-            Return New TextBereich(Ed, Ed.SelStart, Ed.SelEnde)
+            Dim s = Ed.SelStart, en = Ed.SelEnde
+            Dim el = Ed.Umgebend(s, en, "A", "B", "I", "U", "FONT", "SPAN", "STRONG", "EM")
+            Do While en > s AndAlso el IsNot Nothing AndAlso el.InnenStart = s AndAlso el.InnenEnde = en
+                s = el.Start
+                en = el.Ende
+                el = Ed.Umgebend(s, en, "A", "B", "I", "U", "FONT", "SPAN", "STRONG", "EM")
+            Loop
+            Return New TextBereich(Ed, s, en)
         End Function
     End Class
 

@@ -7,6 +7,8 @@ Imports System.Threading
 Public Module App
     Public Haupt As frmMain
     Private UiThread As Thread
+    ''' <summary>The selected node, the tree's root and the page right after the start.</summary>
+    Public Gestartet As String
     Public ReadOnly Programm As String = IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
     Public ReadOnly Eigene As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "/BookME/"
     Public ReadOnly Cfg As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "/BookME/BookME4.cfg"
@@ -34,49 +36,70 @@ Public Module App
         UiThread.Start()
         Assert.True(Bereit.WaitOne(60000), "BookME startet nicht")
         Haupt = Application.OpenForms.OfType(Of frmMain)().First()
+        Gestartet = Ui(Function() Haupt.TreeView1.SelectedNode.Name & " " & Haupt.TreeView1.Nodes(0).Text & vbLf & Haupt.AxDHTMLEdit1.DocumentHTML)
     End Sub
 
     Public Sub Beenden()
         If Haupt Is Nothing Then Exit Sub
-        Ui(Sub() Application.ExitThread())
+        Haupt.Invoke(Sub() Application.ExitThread())
         UiThread.Join(10000)
         Haupt = Nothing
     End Sub
 
     Public Sub Ui(ByVal a As Action)
-        Haupt.Invoke(a)
+        Tun(a)
     End Sub
 
     Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
+        Dim r As T
+        Tun(Sub() r = f())
+        Return r
+    End Function
+
+    Private Function Direkt(Of T)(ByVal f As Func(Of T)) As T
         Return CType(Haupt.Invoke(f), T)
     End Function
 
     ''' <summary>
-    ''' Runs an action on the UI thread and answers, in order, each dialog it opens.
+    ''' Runs an action on the UI thread and answers, in order, each dialog it opens; a dialog
+    ''' beyond the answers, or one that is left open, fails the test.
     ''' </summary>
     Public Sub Tun(ByVal aktion As Action, ByVal ParamArray antworten() As Action(Of Form))
         Dim ar = Haupt.BeginInvoke(aktion)
         Dim i = 0
         Dim Erledigt As New List(Of Form)
-        Dim Ende = Now.AddSeconds(60)
+        Dim Fehler As Exception = Nothing
+        Dim Ende = Now.AddSeconds(20)
         Do Until ar.IsCompleted
-            If Now > Ende Then Throw New TimeoutException("UI-Aktion hängt")
-            Dim dlg As Form = Ui(Function() OffenerDialog(Erledigt))
-            If dlg IsNot Nothing Then
-                If i >= antworten.Length Then
-                    Dim t = DialogText(dlg)
-                    Ui(Sub() dlg.Close())
-                    Throw New InvalidOperationException("Unerwarteter Dialog: " & dlg.Text & " " & t & " " & i & " " & Erledigt.Count & " " & dlg.GetHashCode() & " " & String.Join(",", Erledigt.Select(Function(x) x.GetType().FullName & "|" & x.Text)))
-                End If
+            Dim dlg As Form = Direkt(Function() OffenerDialog(Erledigt))
+            If dlg IsNot Nothing AndAlso i >= antworten.Length Then
+                Dim t = Direkt(Function() DialogText(dlg))
+                Haupt.Invoke(Sub() dlg.Close())
+                Throw New InvalidOperationException("Unerwarteter Dialog: " & dlg.Text & ": " & t)
+            ElseIf dlg IsNot Nothing Then
                 Erledigt.Add(dlg)
                 Dim antwort = antworten(i)
                 i += 1
-                Ui(Sub() antwort(dlg))
-                Ende = Now.AddSeconds(60)
+                ' Asynchron, denn eine Antwort kann selbst einen Dialog öffnen.
+                Haupt.BeginInvoke(Sub()
+                                      Try
+                                          antwort(dlg)
+                                      Catch ex As Exception
+                                          Fehler = ex
+                                      End Try
+                                  End Sub)
+                Ende = Now.AddSeconds(20)
+            ElseIf Fehler IsNot Nothing Or Now > Ende Then
+                For Each f In Erledigt
+                    Haupt.Invoke(Sub() f.Close())
+                Next
+                If Fehler IsNot Nothing Then Throw New Exception("Antwort gescheitert", Fehler)
+                Throw New TimeoutException("UI-Aktion hängt: " & Direkt(Function() String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Text & If(f.Modal, "*", "")))))
             End If
-            Thread.Sleep(50)
+            Thread.Sleep(30)
         Loop
         Haupt.EndInvoke(ar)
+        If Fehler IsNot Nothing Then Throw New Exception("Antwort gescheitert", Fehler)
         Assert.Equal(antworten.Length, i)
     End Sub
 
@@ -102,6 +125,44 @@ Public Module App
                    b.PerformClick()
                End Sub
     End Function
+
+    ''' <summary>Types a path into Mono's file dialog and clicks Open or Save.</summary>
+    Public Function Datei(ByVal Pfad As String) As Action(Of Form)
+        Return Sub(f)
+                   Alle(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown And c.GetType().Name = "ComboBox").Text = Pfad
+                   Alle(f).OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Raises a control's event as the user would, through its protected On... method.</summary>
+    Public Sub Ausloesen(ByVal c As Control, ByVal Methode As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(Methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    Public ReadOnly Property Quelle As TextBox
+        Get
+            Return Haupt.AxDHTMLEdit1.Quelle
+        End Get
+    End Property
+
+    ''' <summary>A new, unchanged book with the page "Einleitung" shown (runs on the UI thread).</summary>
+    Public Sub NeuesBuch()
+        EditorActive = False
+        SaveIt = False
+        Haupt.AxDHTMLEdit1.IsDirty = False
+        Haupt.ToolStripButtonNew.PerformClick()
+    End Sub
+
+    ''' <summary>Double-clicks the text window into edit mode (runs on the UI thread).</summary>
+    Public Sub Bearbeiten()
+        Ausloesen(Quelle, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Selects the first occurrence of Text in the page's source (runs on the UI thread).</summary>
+    Public Sub Markiere(ByVal Text As String, Optional ByVal Laenge As Integer = -1)
+        Quelle.SelectionStart = Quelle.Text.IndexOf(Text)
+        Quelle.SelectionLength = If(Laenge < 0, Text.Length, Laenge)
+    End Sub
 
     Public Function Alle(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Alle(x)))

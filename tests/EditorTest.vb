@@ -1,0 +1,202 @@
+''' <summary>The editing jobs 13 to 21, through frmMain's handlers and the editor's events.</summary>
+<Collection("BookME")>
+Public Class EditorTest
+
+    Private Shared Function Seite() As String
+        Return Ui(Function() Haupt.AxDHTMLEdit1.DocumentHTML)
+    End Function
+
+    Private Shared Sub Taste(ByVal k As Keys)
+        Ausloesen(Quelle, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    <Fact>
+    Public Sub Job13_Seite_bearbeiten_und_mit_F5_speichern()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Assert.True(EditorActive)
+               Markiere("&nbsp;")
+               Quelle.SelectedText = "Hallo Welt"
+               Taste(Keys.F5)
+           End Sub)
+        Assert.False(EditorActive)
+        Assert.True(SaveIt)
+        Assert.Contains("<p>Hallo Welt</p>", RText(1))
+        Assert.True(Ui(Function() Haupt.AxDHTMLEdit1.BrowseMode))
+    End Sub
+
+    <Fact>
+    Public Sub Job14_Fett_und_Schriftgroesse()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("Einleitung</h2>", 10)
+               Haupt.ToolStripButtonBold.PerformClick()
+               Markiere("leitung</b>", 0)
+               Ausloesen(Quelle, "OnKeyUp", New KeyEventArgs(Keys.Right))
+           End Sub)
+        Assert.Contains("<h2><b>Einleitung</b></h2>", Seite())
+        Assert.True(Ui(Function() Haupt.ToolStripButtonBold.Checked))
+        Ui(Sub()
+               Markiere("Einleitung</b>", 10)
+               Haupt.ToolStripComboBox2.SelectedIndex = 4
+           End Sub)
+        Assert.Contains("<b><font size=""5"">Einleitung</font></b>", Seite())
+    End Sub
+
+    <Fact>
+    Public Sub Job15_Ausschneiden_Einfuegen_Rueckgaengig()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("Einleitung")
+               Haupt.ToolStripButtonCut.PerformClick()
+           End Sub)
+        Assert.DoesNotContain("Einleitung", Seite())
+        Assert.Equal("Einleitung", Ui(Function() Clipboard.GetText()))
+        Ui(Sub()
+               Markiere("&nbsp;")
+               Haupt.ToolStripButtonPaste.PerformClick()
+           End Sub)
+        Assert.Contains("<p>Einleitung</p>", Seite())
+        Ui(Sub() Haupt.ToolStripButtonUndo.PerformClick())
+        Assert.DoesNotContain("Einleitung", Seite())
+        Ui(Sub() Haupt.ToolStripButtonRedo.PerformClick())
+        Assert.Contains("<p>Einleitung</p>", Seite())
+    End Sub
+
+    <Fact>
+    Public Sub Job16_Hyperlink_einfuegen_aendern_entfernen()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("Einleitung")
+           End Sub)
+        Dim Adresse As Action(Of Form) = Sub(f)
+                                             CType(f, frmHyperlink).Dateiname.Text = "http://beispiel.example/a"
+                                             CType(f, frmHyperlink).OKButton.PerformClick()
+                                         End Sub
+        Tun(Sub() Haupt.ToolStripButtonHyperlink.PerformClick(), Adresse)
+        Assert.Contains("<a href=""http://beispiel.example/a"">Einleitung</a>", Seite())
+        Ui(Sub() Markiere("Einleitung"))
+        Tun(Sub() Haupt.HyperlinkToolStripMenuItem.PerformClick(),
+            Sub(f)
+                Assert.Equal("http://beispiel.example/a", CType(f, frmHyperlink).Dateiname.Text)
+                CType(f, frmHyperlink).Dateiname.Text = "http://beispiel.example/b"
+                CType(f, frmHyperlink).OKButton.PerformClick()
+            End Sub)
+        Assert.Contains("<a href=""http://beispiel.example/b"">Einleitung</a>", Seite())
+        Assert.DoesNotContain("/a""", Seite())
+        Ui(Sub()
+               Markiere("Einleitung")
+               Haupt.HyperlinkEntfernenToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.Contains("<h2>Einleitung</h2>", Seite())
+    End Sub
+
+    <Fact>
+    Public Sub Job17_Interner_Hyperlink_kopieren_einfuegen_folgen()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0).Nodes(0)
+               Haupt.ToolStripButtonIntLinkCopy.PerformClick()
+               Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0)
+               Bearbeiten()
+               Markiere("&nbsp;", 0)
+               Haupt.ToolStripButtonInternalLink.PerformClick()
+               Taste(Keys.F5)
+           End Sub)
+        Assert.Contains("<p><A href=""bookme:{{0002}}"">Neues Kapitel</A>&nbsp;</p>", RText(1))
+        Ui(Sub()
+               Markiere("Neues Kapitel</A>", 0)
+               Ausloesen(Quelle, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+           End Sub)
+        Assert.Equal("K00022", Ui(Function() Haupt.TreeView1.SelectedNode.Name))
+        Assert.Equal(2, RTextPtr)
+    End Sub
+
+    <Fact>
+    Public Sub Job18_Bild_aus_Datei()
+        Dim Bild = IO.Path.GetTempFileName() & ".png"
+        Using b As New Drawing.Bitmap(4, 4)
+            b.Save(Bild, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("&nbsp;")
+           End Sub)
+        Tun(Sub() Haupt.ToolStripButtonPic.PerformClick(), Datei(Bild))
+        Assert.Contains("<p><img src=""" & Bild.Replace("/", "\") & """></p>", Seite())
+    End Sub
+
+    <Fact>
+    Public Sub Job19_Tabelle_einfuegen_und_Zeile_anfuegen()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("&nbsp;")
+           End Sub)
+        Tun(Sub() Haupt.NeueTabelleToolStripMenuItem1.PerformClick(),
+            Sub(f)
+                Dim t = CType(f, frmTabelleEinfügen)
+                t.Zeilen.Text = "2"
+                t.Spalten.Text = "3"
+                t.OkButton.PerformClick()
+            End Sub)
+        Dim s = Seite()
+        Assert.Contains("align=center", s)
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(s, "<tr>").Count)
+        Assert.Equal(6, Text.RegularExpressions.Regex.Matches(s, "<td>").Count)
+        Ui(Sub()
+               Markiere("&nbsp;</td>", 0)
+               Haupt.ZeileEinfügenToolStripMenuItem.PerformClick()
+               Markiere("&nbsp;</td>", 0)
+               Haupt.SpalteLöschen2ToolStripMenuItem1.PerformClick()
+           End Sub)
+        s = Seite()
+        Assert.Equal(3, Text.RegularExpressions.Regex.Matches(s, "<tr>").Count)
+        Assert.Equal(6, Text.RegularExpressions.Regex.Matches(s, "<td>").Count)
+    End Sub
+
+    <Fact>
+    Public Sub Job20_Horizontale_Linie()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("</h2>", 0)
+               Haupt.HorizontaleLinieToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.Contains("Einleitung<hr noshade size=1></h2>", Seite())
+    End Sub
+
+    <Fact>
+    Public Sub Job21_Suchen_und_Ersetzen()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Quelle.SelectionStart = 0
+           End Sub)
+        Tun(Sub() Haupt.ToolStripButtonFind.PerformClick(),
+            Sub(f)
+                Alle(f).OfType(Of TextBox)().First().Text = "einleitung"
+                CType(f, Form).AcceptButton.PerformClick()
+            End Sub)
+        Assert.Equal("Einleitung", Ui(Function() Quelle.SelectedText))
+        Dim Meldung As New List(Of String)
+        Tun(Sub() Haupt.SuchenUndErsetzenToolStripMenuItem.PerformClick(),
+            Sub(f)
+                Dim d = CType(f, frmSuchenErsetzen)
+                d.Text1.Text = "Einleitung"
+                d.Text2.Text = "Vorwort"
+                d.AlleButton.PerformClick()
+                d.AbbrechenButton.PerformClick()
+            End Sub,
+            Knopf("OK", Meldung))
+        Assert.Equal("Das Ersetzen ist abgeschlossen.", Meldung(0))
+        Assert.Contains("<h2>Vorwort</h2>", Seite())
+        Assert.Contains("<h2>Vorwort</h2>", RText(1))
+    End Sub
+End Class
