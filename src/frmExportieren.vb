@@ -518,6 +518,7 @@ Friend Class frmExportieren
                 DurchsuchenButton.Visible = False
 
                 Label1.Text = "Bitte wählen Sie 'Fertigstellen' um den Exportvorgang zu starten."
+                PfadundDatei.Text = Replace(PfadundDatei.Text, "/", "\")
                 Label2.Visible = False
 
                 ' The extension is added here so that the label and the export both see the final

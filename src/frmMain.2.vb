@@ -245,7 +245,7 @@ Partial Public Class frmMain
                 AxDHTMLEdit1.DocumentHTML = RText(RTextPtr)
             End If
         Else
-            Dateiname = Command()
+            Dateiname = Replace(Command(), "/", "\")
             ' A path passed in quotes has its first and last character stripped, so "C:\a b.bme"
             ' in quotes becomes C:\a b.bme.
             If Strings.Left(Dateiname, 1) = """" Then

@@ -352,6 +352,7 @@ Partial Public Class frmMain
                 .FileName = ""
                 .ValidateNames = True
                 If .ShowDialog() = DialogResult.OK Then
+                    .FileName = Replace(.FileName, "/", "\")
                     Try
                         If Dir(.FileName) <> "" Then
                             ' Vor dem Überschreiben erst eine Kopie anlegen
@@ -655,7 +656,7 @@ Partial Public Class frmMain
         ToolStripStatusLabel1.Text = "Verschieben eines Dokumentes: STRG- und linke Maustaste gedrückt halten, an die gewünschten Stelle ziehen und linke Maustaste loslassen."
     End Sub
 
-    Private Sub ListView1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ListView1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.MouseEnter
         ToolStripStatusLabel1.Text = "Liste aller gefundenen Kapitel und Dokumente"
     End Sub
 

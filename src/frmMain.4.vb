@@ -75,6 +75,7 @@ Partial Public Class frmMain
 
                 Dim cnt As Short
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    .FileName = Replace(.FileName, "/", "\")
                     ' Dateiname changes before the save runs, so if DateiSpeichern throws, the new
                     ' name is kept while the title stays unchanged.
                     Dateiname = .FileName

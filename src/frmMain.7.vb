@@ -630,4 +630,41 @@ Partial Public Class frmMain
             AuswahlGS1 = False
         End If
     End Sub
+    Private Sub CheckBox2Suchen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox2Suchen.Click
+        If EditorActive Then RTextUpdate()
+        ' AuswahlGS2 mirrors the check state (case-sensitive search).
+        If CheckBox2Suchen.Checked = True Then
+            AuswahlGS2 = True
+        Else
+            AuswahlGS2 = False
+        End If
+    End Sub
+    'CM-Texteditor
+    Private Sub HGFToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles HGFToolStripMenuItem1.Click
+        On Error Resume Next
+        ColorDialog1.AllowFullOpen = False
+        ColorDialog1.Color = ColorTranslator.FromHtml(CStr(0))
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then
+            AxDHTMLEdit1.ExecCommand(DHTMLEDLib.DHTMLEDITCMDID.DECMD_SETBACKCOLOR, DHTMLEDLib.OLECMDEXECOPT.OLECMDEXECOPT_DONTPROMPTUSER, ColorTranslator.ToHtml(ColorDialog1.Color))
+        End If
+    End Sub
+    Private Sub ToolStripButtonBackground_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButtonBackground.Click
+        ' Hintergrundbild der Seite; PathChange liest es beim Export als "file://" plus Pfad.
+        With OpenFileDialog1
+            .CheckFileExists = True
+            .Filter = "Bilder (*.gif;*.jpg;*.jpeg;*.png;*.bmp)|*.gif;*.jpg;*.jpeg;*.png;*.bmp|Alle Dateien (*.*)|*.*"
+            .InitialDirectory = PfadBilder
+            .FileName = ""
+            .Title = "Hintergrundbild"
+            If .ShowDialog() = DialogResult.OK Then
+                AxDHTMLEdit1.DOM.body.background = "file://" & Replace(.FileName, "/", "\")
+            End If
+        End With
+    End Sub
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
+        ' Automatisch speichern wie "Speichern", nur ein Buch mit Dateinamen und Änderungen.
+        If Len(Dateiname) > 0 And (SaveIt Or AxDHTMLEdit1.IsDirty) Then
+            ToolStripButtonSave_Click(sender, e)
+        End If
+    End Sub
 End Class

@@ -85,7 +85,7 @@ Partial Public Class frmMain
     ''' Shows the page of the selected search hit: its tree node is selected, so AfterSelect loads
     ''' the page and sets RTextPtr.
     ''' </summary>
-    Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
+    Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click, ListView1.SelectedIndexChanged
         Dim Treffer() As TreeNode
         If ListView1.SelectedItems.Count = 0 Then Exit Sub
         Treffer = TreeView1.Nodes.Find(ListView1.SelectedItems(0).Name, True)

@@ -126,6 +126,7 @@ Friend Class frmOptionen
                     ' Only the file name is kept. Later loads always look for it in
                     ' ZwPfadVorlagen, so a file picked from another folder previews now but is not
                     ' found there next time.
+                    .FileName = Replace(.FileName, "/", "\")
                     Dim Id() As String = Split(.FileName, "\")
                     Label4.Text = Id(UBound(Id))
                     If Frame2.Text = "Dokument" Then

@@ -9,7 +9,7 @@ Public Module App
     Private UiThread As Thread
     ''' <summary>The selected node, the tree's root and the page right after the start.</summary>
     Public Gestartet As String
-    Public ReadOnly Programm As String = IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+    Public ReadOnly Programmordner As String = IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
     Public ReadOnly Eigene As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "/BookME/"
     Public ReadOnly Cfg As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "/BookME/BookME4.cfg"
 
@@ -19,7 +19,7 @@ Public Module App
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Cfg))
         IO.Directory.CreateDirectory(Eigene & "Bilder")
         IO.Directory.CreateDirectory(Eigene & "Formatvorlagen")
-        IO.File.Copy(Programm & "/Formatvorlagen/Dokumentenvorlage 3.htm", Eigene & "Formatvorlagen/Dokumentenvorlage 3.htm", True)
+        IO.File.Copy(Programmordner & "/Formatvorlagen/Dokumentenvorlage 3.htm", Eigene & "Formatvorlagen/Dokumentenvorlage 3.htm", True)
         ' Kein Tipp und keine Update-Prüfung beim ersten Start der Testläufe; das Programm liest
         ' die Einstellungen unter dem Namen des gestarteten Programms, hier des Testläufers.
         Dim Name = Reflection.Assembly.GetEntryAssembly().GetName().Name
@@ -130,12 +130,18 @@ Public Module App
     Public Function Datei(ByVal Pfad As String) As Action(Of Form)
         Return Sub(f)
                    Alle(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown And c.GetType().Name = "ComboBox").Text = Pfad
-                   Alle(f).OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
+                   ' Erst klicken, wenn Monos Dialog seine Vorschaubilder fertig hat (sonst hängt er).
+                   Dim Uhr As New Windows.Forms.Timer With {.Interval = 1500}
+                   AddHandler Uhr.Tick, Sub()
+                                            Uhr.Dispose()
+                                            Alle(f).OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
+                                        End Sub
+                   Uhr.Start()
                End Sub
     End Function
 
     ''' <summary>Raises a control's event as the user would, through its protected On... method.</summary>
-    Public Sub Ausloesen(ByVal c As Control, ByVal Methode As String, ByVal e As EventArgs)
+    Public Sub Ausloesen(ByVal c As Object, ByVal Methode As String, ByVal e As EventArgs)
         c.GetType().GetMethod(Methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
     End Sub
 

@@ -200,3 +200,32 @@ Public Class EditorTest
         Assert.Contains("<h2>Vorwort</h2>", RText(1))
     End Sub
 End Class
+
+''' <summary>The background colour and picture of the unjoined handlers (jobs 14, 18).</summary>
+<Collection("BookME")>
+Public Class HintergrundTest
+    <Fact>
+    Public Sub Job14_Hintergrundfarbe_der_Auswahl()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("Einleitung")
+           End Sub)
+        Tun(Sub() Haupt.HGFToolStripMenuItem1.PerformClick(), Knopf("OK"))
+        Assert.Matches("<h2><span style=""background-color: #[0-9A-F]{6}"">Einleitung</span></h2>", Ui(Function() Haupt.AxDHTMLEdit1.DocumentHTML))
+    End Sub
+
+    <Fact>
+    Public Sub Job18_Hintergrundbild_der_Seite()
+        Dim Bild = Eigene & "Bilder/Hintergrund.png"
+        Using b As New Drawing.Bitmap(2, 2)
+            b.Save(Bild, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+           End Sub)
+        Tun(Sub() Haupt.ToolStripButtonBackground.PerformClick(), Datei(Bild))
+        Assert.Contains("<body background=""file://" & Bild.Replace("/", "\") & """>", Ui(Function() Haupt.AxDHTMLEdit1.DocumentHTML))
+    End Sub
+End Class
