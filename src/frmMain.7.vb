@@ -433,7 +433,7 @@ Partial Public Class frmMain
             ' throws and the Catch handles it.
             PictureBox3.Image = My.Computer.Clipboard.GetImage()
             ' Clipboard images are always stored as JPEG, whatever their source format.
-            PictureBox3.Image.Save(BildPfad, Drawing.Imaging.ImageFormat.Jpeg)
+            PictureBox3.Image.Save(Replace(BildPfad, "\", "/"), Drawing.Imaging.ImageFormat.Jpeg)
             PictureBox3.Image = Nothing
             BildHtml = "<img src=" + Chr(34) + BildPfad + Chr(34) + " border=" + Chr(34) + "0" + Chr(34) + " >"
             Dim SelRange As Object
@@ -606,11 +606,11 @@ Partial Public Class frmMain
             PictureBox3.Image = Image.FromStream(HTMLtoImage)
             'Bild in Verzeichnis speichern
             If Strings.Right(BildName, 4) = ".png" Then
-                PictureBox3.Image.Save(BildPfad + "\" + BildName, Drawing.Imaging.ImageFormat.Png)
+                PictureBox3.Image.Save(Replace(BildPfad + "\" + BildName, "\", "/"), Drawing.Imaging.ImageFormat.Png)
             ElseIf Strings.Right(BildName, 4) = ".gif" Then
-                PictureBox3.Image.Save(BildPfad + "\" + BildName, Drawing.Imaging.ImageFormat.Gif)
+                PictureBox3.Image.Save(Replace(BildPfad + "\" + BildName, "\", "/"), Drawing.Imaging.ImageFormat.Gif)
             Else
-                PictureBox3.Image.Save(BildPfad + "\" + BildName, Drawing.Imaging.ImageFormat.Jpeg)
+                PictureBox3.Image.Save(Replace(BildPfad + "\" + BildName, "\", "/"), Drawing.Imaging.ImageFormat.Jpeg)
             End If
             ' Releases the image from the picture box once it is saved.
             PictureBox3.Image = Nothing

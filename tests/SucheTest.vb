@@ -12,11 +12,11 @@ Public Class SucheTest
                Haupt.TextBoxSuchen.Text = "apfelbaum"
            End Sub)
         Assert.True(AuswahlGS2)
-        Tun(Sub() Haupt.ButtonSuchen.PerformClick(), Knopf("OK"))
+        Tun(Sub() Ausloesen(Haupt.TextBoxSuchen, "OnKeyDown", New KeyEventArgs(Keys.Enter)), Knopf("OK"))
         Assert.Equal(0, Ui(Function() Haupt.ListView1.Items.Count))
         Ui(Sub()
                Haupt.TextBoxSuchen.Text = "Apfelbaum"
-               Haupt.ButtonSuchen.PerformClick()
+               Ausloesen(Haupt.TextBoxSuchen, "OnKeyDown", New KeyEventArgs(Keys.Enter))
            End Sub)
         Assert.Equal("K00023", Ui(Function() Haupt.ListView1.Items(0).Name))
         Assert.Equal(2, RTextPtr)
