@@ -49,7 +49,7 @@ Partial Public Class frmMain
         Else
             ToNode = TreeView1.SelectedNode.PrevNode
         End If
-        TreeView1.Nodes.Remove(TreeView1.SelectedNode)
+        TreeView1.SelectedNode.Remove()
         ' The index is read after the removal. For a previous sibling it does not change, because
         ' only a later node was taken out.
         MyIndex = ToNode.Index
@@ -85,7 +85,7 @@ Partial Public Class frmMain
         If IsNothing(TreeView1.SelectedNode.NextNode) Then
             FromNode = TreeView1.SelectedNode
             ToNode = TreeView1.SelectedNode.Parent.NextNode
-            TreeView1.Nodes.Remove(TreeView1.SelectedNode)
+            TreeView1.SelectedNode.Remove()
             MyIndex = ToNode.Index
             ToNode.Parent.Nodes.Insert(MyIndex, FromNode)
             ToNode.Parent.Expand()
@@ -97,7 +97,7 @@ Partial Public Class frmMain
             ' sibling out. The original node is selected again at the end. Example: A, B, C with A
             ' selected becomes B, A, C.
             TreeView1.SelectedNode = FromNode
-            TreeView1.Nodes.Remove(TreeView1.SelectedNode)
+            TreeView1.SelectedNode.Remove()
             MyIndex = ToNode.Index
             ToNode.Parent.Nodes.Insert(MyIndex, FromNode)
             ToNode.Parent.Expand()

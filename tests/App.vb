@@ -71,6 +71,8 @@ Public Module App
         Dim Fehler As Exception = Nothing
         Dim Ende = Now.AddSeconds(20)
         Do Until ar.IsCompleted
+            ' Ein geschlossener Dialog kann als dieselbe Instanz wieder erscheinen.
+            Erledigt.RemoveAll(Function(f) Not Direkt(Function() f.Visible))
             Dim dlg As Form = Direkt(Function() OffenerDialog(Erledigt))
             If dlg IsNot Nothing AndAlso i >= antworten.Length Then
                 Dim t = Direkt(Function() DialogText(dlg))

@@ -1,6 +1,28 @@
-''' <summary>The tree jobs: new entries, rename, delete, copy, move, sort, history.</summary>
+''' <summary>The tree jobs: new book, new entries, rename, delete, copy, move, sort, history.</summary>
 <Collection("BookME")>
 Public Class BuchTest
+    Private Shared Function Baum() As String
+        Return Ui(Function() String.Join(",", Haupt.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text & "=" & n.Name & If(n.Nodes.Count > 0, "(" & String.Join(",", n.Nodes.Cast(Of TreeNode).Select(Function(k) k.Name)) & ")", ""))))
+    End Function
+
+    Private Shared Sub Waehle(ByVal Name As String)
+        Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes.Find(Name, True)(0)
+    End Sub
+
+    <Fact>
+    Public Sub Job02_Neues_Buch_fragt_nach_Aenderungen()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+           End Sub)
+        Tun(Sub() Haupt.ToolStripButtonNew.PerformClick(), Knopf("Cancel"))
+        Assert.Equal("Neues Kapitel=K00022", Baum())
+        Tun(Sub() Haupt.NeuToolStripMenuItem.PerformClick(), Knopf("No"))
+        Assert.Equal("", Baum())
+        Assert.False(SaveIt)
+        Assert.Equal("BookME - [unbenannt.bme]", Ui(Function() Haupt.Text))
+    End Sub
+
     <Fact>
     Public Sub Job06_Kapitel_und_Dokument_aus_der_Vorlage()
         Ui(Sub()
@@ -9,13 +31,151 @@ Public Class BuchTest
                Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0).Nodes(0)
                Haupt.ToolStripButtonNewDoc.PerformClick()
            End Sub)
-        Assert.Equal("K00022", Ui(Function() Haupt.TreeView1.Nodes(0).Nodes(0).Name))
-        Assert.Equal("K00033", Ui(Function() Haupt.TreeView1.Nodes(0).Nodes(0).Nodes(0).Name))
+        Assert.Equal("Neues Kapitel=K00022(K00033)", Baum())
         Assert.Contains("<h2>Kapitel: [Neues Kapitel]</h2>", RText(2))
         Assert.Contains("<h2>Kapitel: [Neues Dokument]</h2>", RText(3))
         Assert.Contains("<basefont size=""2"" face=""Verdana"">", RText(3))
         Assert.Contains(Format(Now, "yyyy") & ", ", RText(3))
         Assert.Contains(" - " & Autor & "</p>", RText(3))
         Assert.True(SaveIt)
+    End Sub
+
+    <Fact>
+    Public Sub Job07_Umbenennen_ersetzt_den_Platzhalter()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0).Nodes(0)
+               Ausloesen(Haupt.TreeView1, "OnKeyDown", New KeyEventArgs(Keys.F2))
+               Assert.True(Haupt.TreeView1.LabelEdit)
+               Ausloesen(Haupt.TreeView1, "OnAfterLabelEdit", New NodeLabelEditEventArgs(Haupt.TreeView1.SelectedNode, "Vorwort"))
+           End Sub)
+        Assert.Contains("<h2>Kapitel: Vorwort</h2>", RText(2))
+        Assert.False(Ui(Function() Haupt.TreeView1.LabelEdit))
+    End Sub
+
+    <Fact>
+    Public Sub Job08_Kapitel_mit_Dokumenten_loeschen_und_Schluessel_wiederverwenden()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Waehle("K00022")
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+           End Sub)
+        Dim Meldung As New List(Of String)
+        Tun(Sub() Haupt.KapitelOderDokumentLöschenToolStripMenuItem.PerformClick(), Knopf("Yes", Meldung))
+        Assert.StartsWith("Das Kapitel und alle darin enthaltenen Dokumente werden gelöscht.", Meldung(0))
+        Assert.Equal("", Baum())
+        Assert.Equal(New String(Chr(11), 2), RText(2))
+        Assert.Equal(New String(Chr(11), 2), RText(3))
+        Ui(Sub()
+               Waehle("K00011")
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+           End Sub)
+        Assert.Equal("Neues Dokument=K00023", Baum())
+    End Sub
+
+    <Fact>
+    Public Sub Job09_Eintrag_kopieren_und_einfuegen()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+               Waehle("K00023")
+               RText(2) = "Seite zwei"
+               Haupt.ToolStripButtonCopy.PerformClick()
+               Waehle("K00011")
+               Haupt.Einfügen1ToolStripMenuItem1.PerformClick()
+           End Sub)
+        Assert.Equal("Neues Dokument=K00023,Neues Dokument=K00033", Baum())
+        Assert.Equal("Seite zwei", RText(3))
+    End Sub
+
+    <Fact>
+    Public Sub Job10_Verschieben_und_Ablegen()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+               Waehle("K00033")
+               Haupt.ToolStripButtonUp.PerformClick()
+           End Sub)
+        Assert.Equal("Neues Dokument=K00033,Neues Kapitel=K00022", Baum())
+        Ui(Sub() Haupt.ToolStripButtonDown.PerformClick())
+        Assert.Equal("Neues Kapitel=K00022,Neues Dokument=K00033", Baum())
+        ' Strg+Ziehen: auf ein Kapitel (wird Kind), auf ein Dokument (davor), ins Leere (oberste Ebene).
+        Dim Ablegen = Sub(Name As String, Ziel As String)
+                          Dim Knoten = Haupt.TreeView1.Nodes.Find(Name, True)(0)
+                          Haupt.TreeView1.SelectedNode = If(Ziel = "", Nothing, Haupt.TreeView1.Nodes.Find(Ziel, True)(0))
+                          Ausloesen(Haupt.TreeView1, "OnDragDrop", New DragEventArgs(New DataObject(Knoten), 9, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+                      End Sub
+        Ui(Sub() Ablegen("K00033", "K00022"))
+        Assert.Equal("Neues Kapitel=K00022(K00033)", Baum())
+        Ui(Sub()
+               Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0)
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+               Ablegen("K00022", "K00043")
+           End Sub)
+        Assert.Equal("Neues Kapitel=K00022(K00033),Neues Dokument=K00043", Baum())
+        Ui(Sub() Ablegen("K00043", ""))
+        Assert.Equal(2, Ui(Function() Haupt.TreeView1.Nodes.Count))
+        Assert.True(SaveIt)
+    End Sub
+
+    <Fact>
+    Public Sub Job11_Sortieren_Erweitern_Reduzieren()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.TreeView1.Nodes(0).Nodes(0).Text = "Zweig"
+               Haupt.TreeView1.Nodes(0).Nodes(1).Text = "Ast"
+               Waehle("K00032")
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+               Waehle("K00011")
+               Haupt.KapitelSortierenToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.Equal("Ast=K00032(K00043),Zweig=K00022", Baum())
+        Ui(Sub() Haupt.ToolStripButtonErweitern.PerformClick())
+        Assert.True(Ui(Function() Haupt.TreeView1.Nodes(0).Nodes(0).IsExpanded))
+        Ui(Sub() Haupt.AllesReduzierenToolStripMenuItem.PerformClick())
+        Assert.False(Ui(Function() Haupt.TreeView1.Nodes(0).IsExpanded Or Haupt.TreeView1.Nodes(0).Nodes(0).IsExpanded))
+    End Sub
+
+    <Fact>
+    Public Sub Job12_Anzeigen_Zurueck_Vorwaerts()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               RText(2) = "<p>Seite zwei</p>"
+               For Each Name In {"K00022", "K00011", "K00022"}
+                   Waehle(Name)
+                   Ausloesen(Haupt.TreeView1, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(Haupt.TreeView1.SelectedNode, MouseButtons.Left, 1, 0, 0))
+               Next
+           End Sub)
+        Assert.Equal("<p>Seite zwei</p>", Ui(Function() Haupt.AxDHTMLEdit1.DocumentHTML))
+        Assert.Equal("Einleitung » Neues Kapitel", Ui(Function() Haupt.Label1.Text))
+        Ui(Sub() Haupt.ToolStripButtonBack.PerformClick())
+        Assert.Equal("K00011", Ui(Function() Haupt.TreeView1.SelectedNode.Name))
+        Assert.Equal(1, RTextPtr)
+        Ui(Sub() Haupt.ToolStripButtonForward.PerformClick())
+        Assert.Equal("K00022", Ui(Function() Haupt.TreeView1.SelectedNode.Name))
+        ' Über das Ende des Rings hinaus geht es wieder zum Anfang.
+        Ui(Sub() Haupt.ToolStripButtonForward.PerformClick())
+        Assert.Equal("K00011", Ui(Function() Haupt.TreeView1.SelectedNode.Name))
+    End Sub
+
+    <Fact>
+    Public Sub Hoechstens_9999_Eintraege()
+        Ui(Sub()
+               NeuesBuch()
+               ReDim Preserve RText(9999)
+               For i = 2 To 9999
+                   RText(i) = "x"
+               Next
+           End Sub)
+        Dim Meldung As New List(Of String)
+        Tun(Sub() Haupt.ToolStripButtonNewCap.PerformClick(), Knopf("OK", Meldung))
+        Assert.Equal("Die maximale Anzahl von 9.999 Einträgen kann nicht überschritten werden.", Meldung(0))
+        Assert.Equal("", Baum())
     End Sub
 End Class

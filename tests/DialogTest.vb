@@ -38,4 +38,113 @@ Public Class DialogTest
                WriteIni()
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Job29_Info_zeigt_Version()
+        Dim Version As String = ""
+        Tun(Sub() Haupt.InfoToolStripMenuItem.PerformClick(),
+            Sub(f)
+                Version = CType(f, frmAboutBox).LabelVersion.Text
+                CType(f, frmAboutBox).OKButton.PerformClick()
+            End Sub)
+        Assert.Equal("Version " & Ui(Function() WindowsApplication1.My.MyProject.Application.Info.Version.ToString()), Version)
+    End Sub
+
+    <Fact>
+    Public Sub Job25_Drucken_und_Seite_einrichten()
+        Ui(Sub() NeuesBuch())
+        Ui(Sub() Haupt.DruckenToolStripMenuItem.PerformClick())
+        Assert.Equal("Einleitung", Ui(Function() Haupt.AxDHTMLEdit1.DOM.title))
+        Tun(Sub() Haupt.SeiteEinrichtenToolStripMenuItem.PerformClick(), Sub(f) f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub Job26_Eigenschaften_zaehlen_Kapitel_und_Dokumente()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+               Dateiname = "x.bme"
+           End Sub)
+        Dim Meldung As New List(Of String)
+        Tun(Sub() Haupt.EigenschaftenToolStripMenuItem.PerformClick(), Knopf("OK", Meldung))
+        Assert.Contains("1 Einleitung" & vbCr & "2 Kapitel" & vbCr & "1 Dokument(e)", Meldung(0))
+        Assert.Contains("Dateigröße: ", Meldung(0))
+    End Sub
+
+    <Fact>
+    Public Sub Job27_Tabellenraender_Details_und_Fensteransichten()
+        Ui(Sub()
+               Haupt.TabellenränderToolStripMenuItem.PerformClick()
+               Haupt.DokumentendetailsToolStripMenuItem.PerformClick()
+           End Sub)
+        Dim Vorher = Ui(Function() Haupt.AxDHTMLEdit1.ShowBorders)
+        Assert.Equal(Vorher, Ui(Function() Haupt.TabellenränderToolStripMenuItem.Checked))
+        Assert.Equal(Ui(Function() Haupt.AxDHTMLEdit1.ShowDetails), Ui(Function() Haupt.DokumentendetailsToolStripMenuItem.Checked))
+        Ui(Sub() Haupt.TabellenränderToolStripMenuItem.PerformClick())
+        Assert.NotEqual(Vorher, Ui(Function() Haupt.AxDHTMLEdit1.ShowBorders))
+        Ui(Sub() Haupt.ToolStripButtonOne.PerformClick())
+        Assert.True(Ui(Function() Haupt.SplitContainer1.Panel1Collapsed And Haupt.ToolStripButtonTwo.Enabled))
+        Ui(Sub() Haupt.InhaltsverzeichnisUndTextfensterToolStripMenuItem.PerformClick())
+        Assert.False(Ui(Function() Haupt.SplitContainer1.Panel1Collapsed Or Haupt.ToolStripButtonTwo.Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub Job30_Beenden_fragt_nach_Aenderungen_und_schreibt_cfg()
+        Dim Schliessen = Function() As Boolean
+                             Dim e As New ComponentModel.CancelEventArgs
+                             Ausloesen(Haupt, "OnClosing", e)
+                             Return e.Cancel
+                         End Function
+        Ui(Sub()
+               NeuesBuch()
+               SaveIt = True
+               Autor = "Ende"
+           End Sub)
+        Dim Abgebrochen As Boolean
+        Tun(Sub() Abgebrochen = Schliessen(), Knopf("Cancel"))
+        Assert.True(Abgebrochen)
+        Tun(Sub() Abgebrochen = Schliessen(), Knopf("No"))
+        Assert.False(Abgebrochen)
+        Ui(Sub() SaveIt = False)
+        Assert.False(Ui(Function() Schliessen()))
+        Assert.Contains("[Autor]=Ende", IO.File.ReadAllText(Cfg))
+        ' Beim nächsten Start liest ReadIni die Datei zurück.
+        Ui(Sub()
+               Autor = "Anders"
+               Haupt.Width = 700
+               ReadIni()
+           End Sub)
+        Assert.Equal("Ende", Autor)
+        Assert.NotEqual(700, Ui(Function() Haupt.Width))
+    End Sub
+
+    <Fact>
+    Public Sub Updatepruefung_meldet_nur_neuere_Versionen()
+        Dim Port = 19000 + New Random().Next(1000)
+        Dim Server As New Net.HttpListener
+        Server.Prefixes.Add("http://127.0.0.1:" & Port & "/")
+        Server.Start()
+        Dim Eigene = Ui(Function() WindowsApplication1.My.MyProject.Application.Info.Version)
+        Dim Antworten As New Queue(Of String)({New Version(Eigene.Major + 1, 0).ToString(), Eigene.ToString()})
+        Dim Dienst = Threading.Tasks.Task.Run(Sub()
+                                                  For i = 1 To 2
+                                                      Dim c = Server.GetContext()
+                                                      Dim Daten = Text.Encoding.ASCII.GetBytes(Antworten.Dequeue())
+                                                      c.Response.OutputStream.Write(Daten, 0, Daten.Length)
+                                                      c.Response.Close()
+                                                  Next
+                                              End Sub)
+        Dim Alt = WebAdresse
+        Dim Meldung As New List(Of String)
+        Ui(Sub() WebAdresse = "127.0.0.1:" & Port)
+        Tun(Sub() VersionPruefen(), Knopf("OK", Meldung))
+        Assert.Contains("(" & (Eigene.Major + 1) & ".0)", Meldung(0))
+        Ui(Sub() VersionPruefen())
+        Assert.True(Dienst.Wait(5000))
+        Server.Stop()
+        Ui(Sub() VersionPruefen())
+        Ui(Sub() WebAdresse = Alt)
+    End Sub
 End Class
