@@ -112,13 +112,10 @@ Namespace AxDHTMLEDLib
         End Sub
 
 #Region "Quelltext und Auswahl"
-        Friend Property SelStart As Integer
+        Friend ReadOnly Property SelStart As Integer
             Get
                 Return Quelle.SelectionStart
             End Get
-            Set(ByVal value As Integer)
-                Quelle.SelectionStart = value
-            End Set
         End Property
 
         Friend ReadOnly Property SelEnde As Integer
@@ -375,11 +372,12 @@ Namespace AxDHTMLEDLib
         ''' <summary>Face or size of the font tag around the caret, else of the basefont.</summary>
         Private Function Schrift(ByVal s As Integer, ByVal en As Integer, ByVal Name As String) As String
             Dim Wert As String = ""
-            For Each el In Elemente()
+            Dim Alle = Elemente()
+            For Each el In Alle
                 If el.tagName = "FONT" AndAlso el.Start <= s AndAlso en <= el.Ende AndAlso Attribut(el.StartTag, Name) <> "" Then Wert = Attribut(el.StartTag, Name)
             Next
             If Wert = "" Then
-                Dim b = Elemente().FirstOrDefault(Function(x) x.tagName = "BASEFONT")
+                Dim b = Alle.FirstOrDefault(Function(x) x.tagName = "BASEFONT")
                 If b IsNot Nothing Then Wert = Attribut(b.StartTag, Name)
             End If
             Return Wert
