@@ -50,6 +50,8 @@ Namespace AxDHTMLEDLib
             Quelle.WordWrap = False
             Quelle.HideSelection = False
             Quelle.Dock = DockStyle.Fill
+            ' Kein eigenes Menü des Textfensters: die rechte Maustaste gehört ShowContextMenu.
+            Quelle.ContextMenu = New ContextMenu
             Controls.Add(Quelle)
         End Sub
 
@@ -120,9 +122,19 @@ Namespace AxDHTMLEDLib
 
         Friend ReadOnly Property SelEnde As Integer
             Get
-                Return Quelle.SelectionStart + Quelle.SelectionLength
+                Return Quelle.SelectionStart + Quelle.SelectedText.Length
             End Get
         End Property
+
+        ''' <summary>Where the selection begins or ends inside a tag, it is taken to that tag's edge.</summary>
+        Friend Sub TagKanten()
+            Dim s = SelStart, en = SelEnde
+            For Each m As Match In Regex.Matches(Quelle.Text, "<[^>]*>")
+                If m.Index < s And s < m.Index + m.Length Then s = m.Index + m.Length
+                If m.Index < en And en < m.Index + m.Length Then en = m.Index
+            Next
+            If s <> SelStart Or en <> SelEnde Then Markiere(s, Math.Max(s, en))
+        End Sub
 
         Friend Sub Markiere(ByVal Start As Integer, ByVal Ende As Integer)
             Quelle.SelectionStart = Start
@@ -198,7 +210,7 @@ Namespace AxDHTMLEDLib
 
         ''' <summary>"Control" when the selection is exactly one img tag, else "Text" or "None".</summary>
         Friend Function AuswahlTyp() As String
-            If Quelle.SelectionLength = 0 Then Return "None"
+            If Quelle.SelectedText.Length = 0 Then Return "None"
             If Regex.IsMatch(Quelle.SelectedText.Trim(), "^<img\b[^>]*>$", RegexOptions.IgnoreCase) Then Return "Control"
             Return "Text"
         End Function
@@ -224,7 +236,7 @@ Namespace AxDHTMLEDLib
                 Case DHTMLEDITCMDID.DECMD_UNLINK
                     Return Frei(Umgebend(s, en, "A") IsNot Nothing OrElse Quelle.SelectedText.ToLower().Contains("<a "))
                 Case DHTMLEDITCMDID.DECMD_CUT, DHTMLEDITCMDID.DECMD_COPY
-                    Return Frei(Quelle.SelectionLength > 0)
+                    Return Frei(Quelle.SelectedText.Length > 0)
                 Case Else
                     Return DHTMLEDITCMDF.DECMDF_ENABLED
             End Select
@@ -251,6 +263,7 @@ Namespace AxDHTMLEDLib
         End Function
 
         Public Function ExecCommand(ByVal cmdID As DHTMLEDITCMDID, Optional ByVal cmdexecopt As OLECMDEXECOPT = OLECMDEXECOPT.OLECMDEXECOPT_DODEFAULT, Optional ByVal pInVar As Object = Nothing) As Object
+            If cmdID <> DHTMLEDITCMDID.DECMD_GETFONTNAME And cmdID <> DHTMLEDITCMDID.DECMD_GETFONTSIZE Then TagKanten()
             Dim s = SelStart, en = SelEnde
             Dim Auswahl = Quelle.SelectedText
             Select Case cmdID
@@ -335,7 +348,7 @@ Namespace AxDHTMLEDLib
                     Dim Text = Suchen.Frage()
                     If Len(Text) > 0 Then
                         Dim r As New TextBereich(Me, en, Quelle.TextLength)
-                        If r.findText(Text) Then r.select() Else MsgBox("Der Suchvorgang ist abgeschlossen.", MsgBoxStyle.Information)
+                        If r.findText(Text) Then r.select() Else MsgBox("Der Suchvorgang ist abgeschlossen.", MsgBoxStyle.Information, "Hinweis")
                     End If
                 Case DHTMLEDITCMDID.DECMD_GETFONTNAME
                     Return Schrift(s, en, "face")
@@ -347,7 +360,7 @@ Namespace AxDHTMLEDLib
 
         ''' <summary>Wraps the selection in tags; without a selection the page stays as it is.</summary>
         Private Sub Umschliesse(ByVal Anfang As String, ByVal Schluss As String)
-            If Quelle.SelectionLength > 0 Then Ersetze(SelStart, SelEnde, Anfang & Quelle.SelectedText & Schluss)
+            If Quelle.SelectedText.Length > 0 Then Ersetze(SelStart, SelEnde, Anfang & Quelle.SelectedText & Schluss)
         End Sub
 
         Private Sub Wechsle(ByVal Von As Stack(Of String), ByVal Nach As Stack(Of String))
@@ -446,7 +459,7 @@ Namespace AxDHTMLEDLib
         Private Sub Quelle_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Quelle.KeyDown
             Dim ev = DOM.parentWindow.event
             ev.Neu(Me)
-            ev.keyCode = e.KeyValue
+            ev.keyCode = e.KeyCode
             ev.ctrlKey = e.Control
             RaiseEvent onkeydown(Me, e)
         End Sub
@@ -512,7 +525,9 @@ Namespace AxDHTMLEDLib
                 Return If(m.Success, m.Groups(1).Value, "")
             End Get
             Set(ByVal value As String)
+                ' Caret and selection stay where they were in the text.
                 Dim t = Ed.DocumentHTML
+                Dim s = Ed.SelStart, en = Ed.SelEnde
                 Dim m = Regex.Match(t, "<title>(.*?)</title>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
                 If m.Success Then
                     Ed.Ersetze(m.Groups(1).Index, m.Groups(1).Index + m.Groups(1).Length, value, False)
@@ -520,6 +535,8 @@ Namespace AxDHTMLEDLib
                     m = Regex.Match(t, "<head[^>]*>", RegexOptions.IgnoreCase)
                     If m.Success Then Ed.Ersetze(m.Index + m.Length, m.Index + m.Length, "<title>" & value & "</title>", False)
                 End If
+                Dim d = Ed.DocumentHTML.Length - t.Length
+                If m.Success Then Ed.Markiere(If(s > m.Index, s + d, s), If(en > m.Index, en + d, en))
             End Set
         End Property
     End Class
@@ -584,6 +601,7 @@ Namespace AxDHTMLEDLib
 
         ''' <summary>A selection of all of an inline element's content takes in the element's tags.</summary>
         Public Function createRange() As TextBereich
+            Ed.TagKanten()
             Dim s = Ed.SelStart, en = Ed.SelEnde
             Dim el = Ed.Umgebend(s, en, "A", "B", "I", "U", "FONT", "SPAN", "STRONG", "EM")
             Do While en > s AndAlso el IsNot Nothing AndAlso el.InnenStart = s AndAlso el.InnenEnde = en

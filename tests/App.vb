@@ -164,6 +164,9 @@ Public Module App
     ''' <summary>Double-clicks the text window into edit mode (runs on the UI thread).</summary>
     Public Sub Bearbeiten()
         Ausloesen(Quelle, "OnDoubleClick", EventArgs.Empty)
+        ' Wie nach dem Loslassen der Maus zeigen die Schriftlisten die Schrift an der Einfügemarke.
+        Quelle.Select(0, 0)
+        Ausloesen(Quelle, "OnKeyUp", New KeyEventArgs(Keys.None))
     End Sub
 
     ''' <summary>Selects the first occurrence of Text in the page's source (runs on the UI thread).</summary>

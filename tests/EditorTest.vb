@@ -24,6 +24,72 @@ Public Class EditorTest
         Assert.True(SaveIt)
         Assert.Contains("<p>Hallo Welt</p>", RText(1))
         Assert.True(Ui(Function() Haupt.AxDHTMLEdit1.BrowseMode))
+        Ui(Sub()
+               Bearbeiten()
+               Markiere("Hallo")
+               Quelle.SelectedText = "Tschüss"
+               Taste(Keys.Control Or Keys.S)
+           End Sub)
+        Assert.Contains("<p>Tschüss Welt</p>", RText(1))
+    End Sub
+
+    <Fact>
+    Public Sub Auswahl_ueber_Zeilen_und_in_Tags()
+        Dim Zeilen = "eins" & vbCrLf & "zwei"
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("&nbsp;")
+               Quelle.SelectedText = Zeilen
+               Markiere(Zeilen)
+               Haupt.ToolStripButtonBold.PerformClick()
+           End Sub)
+        Assert.Contains("<p><b>" & Zeilen & "</b></p>", Seite())
+        Ui(Sub()
+               Markiere(Zeilen)
+               Haupt.ToolStripButtonNumber.PerformClick()
+           End Sub)
+        Assert.Contains("<b><ol>" & vbCrLf & "<li>eins</li>" & vbCrLf & "<li>zwei</li>" & vbCrLf & "</ol></b></p>", Seite())
+        ' Eine Auswahl, die in Tags beginnt und endet, reicht bis an deren Rand.
+        Ui(Sub()
+               Markiere("2>Einleitung</h")
+               Haupt.ToolStripButtonItalic.PerformClick()
+           End Sub)
+        Assert.Contains("<h2><i>Einleitung</i></h2>", Seite())
+        Ui(Sub()
+               Haupt.AllesMarkierenToolStripMenuItem.PerformClick()
+               Haupt.ToolStripButtonCut.PerformClick()
+           End Sub)
+        Assert.Equal("", Seite())
+    End Sub
+
+    <Fact>
+    Public Sub Drucken_laesst_die_Einfuegemarke_im_Text()
+        Ui(Sub()
+               NeuesBuch()
+               Bearbeiten()
+               Markiere("&nbsp;", 0)
+               Haupt.DruckenToolStripMenuItem.PerformClick()
+               Quelle.SelectedText = "Notiz"
+           End Sub)
+        Assert.Contains("<title>Einleitung</title>", Seite())
+        Assert.Contains("<p>Notiz&nbsp;</p>", Seite())
+    End Sub
+
+    <Fact>
+    Public Sub Rechte_Maustaste_oeffnet_gleich_das_Kontextmenue_des_Programms()
+        Dim Punkt = Ui(Function()
+                           NeuesBuch()
+                           Haupt.Activate()
+                           Return Quelle.PointToScreen(New Drawing.Point(30, 30))
+                       End Function)
+        Process.Start("xdotool", "mousemove " & Punkt.X & " " & Punkt.Y & " click 3").WaitForExit()
+        Dim Ende = Now.AddSeconds(5)
+        Do Until Ui(Function() Haupt.ContextMenuStrip1.Visible) Or Now > Ende
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.True(Ui(Function() Haupt.ContextMenuStrip1.Visible))
+        Ui(Sub() Haupt.ContextMenuStrip1.Close())
     End Sub
 
     <Fact>
@@ -185,6 +251,17 @@ Public Class EditorTest
                 CType(f, Form).AcceptButton.PerformClick()
             End Sub)
         Assert.Equal("Einleitung", Ui(Function() Quelle.SelectedText))
+        Dim Titel As String = ""
+        Tun(Sub() Haupt.ToolStripButtonFind.PerformClick(),
+            Sub(f)
+                Alle(f).OfType(Of TextBox)().First().Text = "Nirgends"
+                CType(f, Form).AcceptButton.PerformClick()
+            End Sub,
+            Sub(f)
+                Titel = f.Text
+                Knopf("OK")(f)
+            End Sub)
+        Assert.Equal("Hinweis", Titel)
         Dim Meldung As New List(Of String)
         Tun(Sub() Haupt.SuchenUndErsetzenToolStripMenuItem.PerformClick(),
             Sub(f)
