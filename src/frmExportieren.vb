@@ -381,8 +381,9 @@ Friend Class frmExportieren
 
                         End Select
                     End If
-                    ' Dispose runs after every export attempt, because the export routines catch
-                    ' and report their own errors.
+                    ' Close and Dispose run after every export attempt, because the export
+                    ' routines catch and report their own errors.
+                    Me.Close()
                     Me.Dispose()
                 Case Else
                     Exit Sub
@@ -666,7 +667,7 @@ Friend Class frmExportieren
 
             ' Each icon is copied only if it exists in the program folder, so its absence does not
             ' stop the export.
-            If Dir(My.Application.Info.DirectoryPath & "\Pixel.gif") <> "" Then My.Computer.FileSystem.CopyFile(My.Application.Info.DirectoryPath & "\Pixel.gif", htmlPfad & "images\Pixel.gif", True)
+            If Dir(My.Application.Info.DirectoryPath & "\Pixel.gif") <> "" Then My.Computer.FileSystem.CopyFile(My.Application.Info.DirectoryPath & "\Pixel.gif", htmlPfad & "images\pixel.gif", True)
             If Dir(My.Application.Info.DirectoryPath & "\Kapitel.gif") <> "" Then My.Computer.FileSystem.CopyFile(My.Application.Info.DirectoryPath & "\Kapitel.gif", htmlPfad & "images\Kapitel.gif", True)
             If Dir(My.Application.Info.DirectoryPath & "\Dokument.gif") <> "" Then My.Computer.FileSystem.CopyFile(My.Application.Info.DirectoryPath & "\Dokument.gif", htmlPfad & "images\Dokument.gif", True)
 

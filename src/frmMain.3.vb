@@ -539,9 +539,9 @@ Partial Public Class frmMain
 
         On Error Resume Next
 
-        ' KeyState 9 is the left mouse button (1) plus Ctrl (8) and nothing else. If Shift or Alt
-        ' is also held, the value differs and the drag is ignored.
-        If e.KeyState <> 9 Then
+        ' Only the left mouse button plus Ctrl and nothing else moves. If Shift or Alt is also
+        ' held, the drag is ignored. Mono's KeyState is always 0, so both are read directly.
+        If Control.MouseButtons <> MouseButtons.Left Or Control.ModifierKeys <> Keys.Control Then
             ' CTRL-Taste wurde bei der Bewegung des Objektes nicht gedrückt
             Exit Sub
         End If
@@ -580,7 +580,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        If e.KeyState <> 9 Then
+        If Control.MouseButtons <> MouseButtons.Left Or Control.ModifierKeys <> Keys.Control Then
             ' CTRL-Taste wurde bei der Bewegung des Objektes nicht gedrückt
             Exit Sub
         End If

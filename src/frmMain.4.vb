@@ -568,8 +568,8 @@ Partial Public Class frmMain
                             tr = AxDHTMLEdit1.DOM.selection.createRange()
 
                             ' Only an image whose src is in double quotes is checked; a drive
-                            ' letter at position 2, as in "C:", marks a local file, which may be
-                            ' deleted after asking.
+                            ' letter at position 2, as in "C:", or a leading "\" marks a local
+                            ' file, which may be deleted after asking.
                             If LCase(tr.commonParentElement.outerHTML) Like "<img *" Then
                                 dr = tr.commonParentElement.outerHTML
                                 pos0 = InStr(LCase(dr), "src=")
@@ -581,7 +581,7 @@ Partial Public Class frmMain
                                         pos0 = InStr(pos1, dr, Chr(34))
                                         If pos0 > 0 Then
                                             dr = Mid(dr, pos1, pos0 - pos1)
-                                            If Mid(dr, 2, 1) = ":" Then
+                                            If Mid(dr, 2, 1) = ":" Or Strings.Left(dr, 1) = "\" Then
                                                 If MsgBox("Soll das Bild '" & dr & "'" & vbCr & "zur weiteren Verwendung gespeichert bleiben?", MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                                                     Kill(dr)
                                                 End If

@@ -505,9 +505,10 @@ Partial Public Class frmMain
                                 If i2 > 0 Then
                                     i3 = i2
                                     s3 = Mid(TextBox1.Text, i1, i2 - i1) 'dateidownload
-                                    ' A second character ":" marks a drive path such as "C:\...".
-                                    ' Such sources are already local and stay as they are.
-                                    If Mid(s3, 2, 1) <> ":" Then 'Kein Laufwerk
+                                    ' A second character ":" marks a drive path such as "C:\...",
+                                    ' a leading "\" a rooted one. Such sources are already local
+                                    ' and stay as they are.
+                                    If Mid(s3, 2, 1) <> ":" And Strings.Left(s3, 1) <> "\" Then 'Kein Laufwerk
                                         If LCase(Strings.Left(s3, 5)) <> "http:" Then 'Adresse vervollständigen
                                             ' The base address is asked for once per run and then
                                             ' reused for every further relative address.

@@ -385,7 +385,7 @@ Partial Class frmMain
         'SuchenUndErsetzenToolStripMenuItem
         '
         Me.SuchenUndErsetzenToolStripMenuItem.Name = "SuchenUndErsetzenToolStripMenuItem"
-        Me.SuchenUndErsetzenToolStripMenuItem.Text = "Suchen und &Ersetzen..."
+        Me.SuchenUndErsetzenToolStripMenuItem.Text = "Suchen und Erset&zen..."
 '
         'ToolStripSeparator23
         '
@@ -576,7 +576,7 @@ Partial Class frmMain
         'InfoToolStripMenuItem
         '
         Me.InfoToolStripMenuItem.Name = "InfoToolStripMenuItem"
-        Me.InfoToolStripMenuItem.Text = "&Info"
+        Me.InfoToolStripMenuItem.Text = "Inf&o"
         Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DateiToolStripMenuItem, Me.BearbeitenToolStripMenuItem, Me.EinfügenToolStripMenuItem, Me.AnsichtToolStripMenuItem, Me.HilfeToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"

@@ -121,6 +121,39 @@ Public Class BuchTest
         Assert.True(SaveIt)
     End Sub
 
+    ''' <summary>Ctrl+drag with the real mouse and keyboard, as Mono hands them to the drag events.</summary>
+    <Fact>
+    Public Sub Job10_Strg_Ziehen_mit_der_Maus()
+        Dim Ziehen = Sub(Name As String, Ziel As String)
+                         Dim p = Ui(Function() {Name, Ziel}.Select(Function(n)
+                                                                      Dim b = Haupt.TreeView1.Nodes.Find(n, True)(0).Bounds
+                                                                      Return Haupt.TreeView1.PointToScreen(New Drawing.Point(b.X + 10, b.Y + b.Height \ 2))
+                                                                  End Function).ToArray())
+                         Process.Start("xdotool", String.Format("keydown ctrl mousemove {0} {1} mousedown 1 sleep 0.3 mousemove {2} {3} sleep 0.3 mousemove {4} {5} sleep 0.3 mousemove {6} {7} sleep 0.5 mouseup 1 keyup ctrl",
+                                                                 p(0).X, p(0).Y, p(0).X + 15, p(0).Y + 5, p(1).X, p(1).Y - 2, p(1).X + 2, p(1).Y)).WaitForExit()
+                         Threading.Thread.Sleep(500)
+                     End Sub
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+               Haupt.TreeView1.ExpandAll()
+               Haupt.Activate()
+           End Sub)
+        Ziehen("K00033", "K00022")
+        Assert.Equal("Neues Kapitel=K00022(K00033)", Baum())
+        Ui(Sub()
+               Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0)
+               Haupt.ToolStripButtonNewDoc.PerformClick()
+               Haupt.TreeView1.ExpandAll()
+           End Sub)
+        Ziehen("K00043", "K00033")
+        Assert.Equal("Neues Kapitel=K00022(K00043,K00033)", Baum())
+        Dim Datei = IO.Path.GetTempFileName()
+        Ui(Sub() DateiSpeichern(Datei))
+        Assert.Contains("Neues Dokument" & vbTab & "K00022K00043", IO.File.ReadAllText(Datei))
+    End Sub
+
     <Fact>
     Public Sub Job11_Sortieren_Erweitern_Reduzieren()
         Ui(Sub()

@@ -59,6 +59,14 @@ Public Class DialogTest
     End Sub
 
     <Fact>
+    Public Sub Menuebuchstaben_je_Menue_nur_einmal()
+        For Each Menue In Ui(Function() Haupt.MenuStrip1.Items.OfType(Of ToolStripMenuItem).ToArray())
+            Dim Buchstaben = Ui(Function() Menue.DropDownItems.OfType(Of ToolStripMenuItem).Select(Function(m) m.Text).Where(Function(t) t.Contains("&")).Select(Function(t) Char.ToLower(t(t.IndexOf("&") + 1))).ToList())
+            Assert.Equal(Buchstaben.Distinct().Count(), Buchstaben.Count)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Job26_Eigenschaften_zaehlen_Kapitel_und_Dokumente()
         Ui(Sub()
                NeuesBuch()

@@ -196,6 +196,16 @@ Public Class EditorTest
            End Sub)
         Tun(Sub() Haupt.ToolStripButtonPic.PerformClick(), Datei(Bild))
         Assert.Contains("<p><img src=""" & Bild.Replace("/", "\") & """></p>", Seite())
+        ' Ein lokales Bild braucht beim Einfügen keine Web-Adresse; Entf bietet an, die Datei zu löschen.
+        Tun(Sub()
+                Clipboard.SetText("Text")
+                Markiere("</body>", 0)
+                Haupt.ToolStripButtonPaste.PerformClick()
+                Markiere("<img src=""" & Bild.Replace("/", "\") & """>")
+                Taste(Keys.Delete)
+            End Sub, Knopf("No"))
+        Assert.Contains("Text</body>", Seite())
+        Assert.False(IO.File.Exists(Bild))
     End Sub
 
     <Fact>

@@ -47,6 +47,7 @@ Public Class ExportTest
     Public Sub Job24_BME_Zweig_wieder_geoeffnet()
         Buch()
         Exportieren(2, 0, Ordner & "/Zweig.bme")
+        Assert.True(Ui(Function() Haupt.Enabled))
         Ui(Sub() SaveIt = False)
         Tun(Sub() Haupt.ToolStripButtonOpen.PerformClick(), Datei(Ordner & "/Zweig.bme"))
         Assert.Equal("Einleitung|K00022|K00033", Ui(Function() Haupt.TreeView1.Nodes(0).Text & "|" & Haupt.TreeView1.Nodes(0).Nodes(0).Name & "|" & Haupt.TreeView1.Nodes(0).Nodes(0).Nodes(0).Name))
@@ -62,6 +63,7 @@ Public Class ExportTest
         Assert.Contains("<img src=""images/Foto.png"">", IO.File.ReadAllText(Ordner & "/Alles/bme0002.htm"))
         Assert.True(IO.File.Exists(Ordner & "/Alles/images/Foto.png"))
         Assert.True(IO.File.Exists(Ordner & "/Alles/images/Kapitel.gif"))
+        Assert.True(IO.File.Exists(Ordner & "/Alles/images/pixel.gif"))
         Assert.Contains("<a href=""bme0002.htm"">zum Kapitel</a>", IO.File.ReadAllText(Ordner & "/Alles/bme0003.htm"))
     End Sub
 
