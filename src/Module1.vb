@@ -3,6 +3,16 @@ Module Module1
         System.Threading.Thread.Sleep(dwMilliseconds)
     End Sub
 
+    ' Öffnet ein Dokument oder eine Adresse mit dem Programm des Systems. Unter Unix erreicht
+    ' Process.Start eines Dokumentes xdg-open nicht, daher wird es direkt gestartet, ohne zu warten.
+    Public Sub SystemOeffnen(ByVal Ziel As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start(New ProcessStartInfo("xdg-open", """" & Replace(Ziel, "\", "/").Trim(""""c) & """") With {.UseShellExecute = False})
+        Else
+            Process.Start(Ziel)
+        End If
+    End Sub
+
     'Programm-Informationen
     Public FontNames(5) As String
     Public FontSizes(6) As String

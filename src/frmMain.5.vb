@@ -713,7 +713,7 @@ Partial Public Class frmMain
         Try
             ' The help file is opened with the program associated with .chm. Any failure, such as
             ' a missing file, shows the message below.
-            Process.Start(My.Application.Info.DirectoryPath & "\" & "BookME.chm")
+            SystemOeffnen(My.Application.Info.DirectoryPath & "\" & "BookME.chm")
         Catch ex As Exception
             MsgBox("Die Hilfe-Datei 'BookME.chm' befindet sich nicht im Programmordner.", _
                    MsgBoxStyle.Information, Title:="Hinweis")

@@ -126,7 +126,7 @@ Partial Public Class frmMain
 
 	Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
 		Try
-			System.Diagnostics.Process.Start("http://www.softwarehaus.example")
+			SystemOeffnen("http://www.softwarehaus.example")
 		Catch ex As Exception
 			MsgBox("Der Browser für den Internet-Zugriff konnte nicht gestartet werden.", MsgBoxStyle.Information, "Hinweis")
 		End Try
@@ -191,7 +191,7 @@ Partial Public Class frmMain
 					Url = Mid(HTMLSource, HrefStart, i - HrefStart)
 					If Len(Url) > 7 Then
 						If LCase(Microsoft.VisualBasic.Left(Url, 7)) = "file://" Then Url = """" & Mid(Url, 8) & """"
-						Process.Start(Url)
+						SystemOeffnen(Url)
 					End If
 				End If
 			End If

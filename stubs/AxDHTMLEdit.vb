@@ -301,11 +301,11 @@ Namespace AxDHTMLEDLib
                     End If
                 Case DHTMLEDITCMDID.DECMD_CUT
                     If Auswahl.Length > 0 Then
-                        Clipboard.SetText(Auswahl)
+                        Kopiere(Auswahl)
                         Ersetze(s, en, "", False)
                     End If
                 Case DHTMLEDITCMDID.DECMD_COPY
-                    If Auswahl.Length > 0 Then Clipboard.SetText(Auswahl)
+                    If Auswahl.Length > 0 Then Kopiere(Auswahl)
                 Case DHTMLEDITCMDID.DECMD_PASTE
                     Dim Text = If(pInVar Is Nothing, Clipboard.GetText(), CStr(pInVar))
                     Ersetze(s, en, Text, False)
@@ -357,6 +357,26 @@ Namespace AxDHTMLEDLib
             End Select
             Return Nothing
         End Function
+
+        ''' <summary>
+        ''' Puts text on the system clipboard. Under Unix xclip holds it: once Mono's own clipboard
+        ''' has held text, it no longer reads what other programs copy.
+        ''' </summary>
+        Private Shared Sub Kopiere(ByVal Text As String)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Try
+                    Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("xclip", "-selection clipboard -i") With {.UseShellExecute = False, .RedirectStandardInput = True})
+                        Dim Daten = System.Text.Encoding.UTF8.GetBytes(Text)
+                        p.StandardInput.BaseStream.Write(Daten, 0, Daten.Length)
+                        p.StandardInput.Close()
+                        p.WaitForExit()
+                    End Using
+                    Exit Sub
+                Catch ex As ComponentModel.Win32Exception
+                End Try
+            End If
+            Clipboard.SetText(Text)
+        End Sub
 
         ''' <summary>Wraps the selection in tags; without a selection the page stays as it is.</summary>
         Private Sub Umschliesse(ByVal Anfang As String, ByVal Schluss As String)

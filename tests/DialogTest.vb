@@ -50,6 +50,35 @@ Public Class DialogTest
         Assert.Equal("Version " & Ui(Function() WindowsApplication1.My.MyProject.Application.Info.Version.ToString()), Version)
     End Sub
 
+    ''' <summary>Help, BookME im Web and a hyperlink reach the system's opener (jobs 29, 16).</summary>
+    <Fact>
+    Public Sub Job29_Hilfe_Web_und_Hyperlink_ueber_xdg_open()
+        Dim Ordner = IO.Path.GetTempPath() & "Pfad" & Guid.NewGuid().ToString("N")
+        IO.Directory.CreateDirectory(Ordner)
+        IO.File.WriteAllText(Ordner & "/xdg-open", "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & Ordner & "/Aufrufe""" & vbLf)
+        Process.Start("chmod", "+x " & Ordner & "/xdg-open").WaitForExit()
+        Dim Pfad = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Ordner & ":" & Pfad)
+        Try
+            Ui(Sub()
+                   NeuesBuch()
+                   Haupt.ToolStripButtonHelp.PerformClick()
+                   Ausloesen(Haupt.PictureBox1, "OnClick", EventArgs.Empty)
+                   RText(1) = "<p><a href=""http://beispiel.example/seite"">Seite</a></p>"
+                   Haupt.AxDHTMLEdit1.DocumentHTML = RText(1)
+                   Markiere("Seite</a>", 0)
+                   Ausloesen(Quelle, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+               End Sub)
+            Dim Ende = Now.AddSeconds(10)
+            Do Until IO.File.Exists(Ordner & "/Aufrufe") AndAlso IO.File.ReadAllLines(Ordner & "/Aufrufe").Length = 3 Or Now > Ende
+                Threading.Thread.Sleep(100)
+            Loop
+            Assert.Equal({"http://beispiel.example/seite", "http://www.softwarehaus.example", Programmordner & "/BookME.chm"}.OrderBy(Function(z) z), IO.File.ReadAllLines(Ordner & "/Aufrufe").OrderBy(Function(z) z))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", Pfad)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Job25_Drucken_und_Seite_einrichten()
         Ui(Sub() NeuesBuch())

@@ -130,6 +130,22 @@ Public Class EditorTest
         Assert.DoesNotContain("Einleitung", Seite())
         Ui(Sub() Haupt.ToolStripButtonRedo.PerformClick())
         Assert.Contains("<p>Einleitung</p>", Seite())
+        ' Text aus einem anderen Programm.
+        Xclip("-i", Text.Encoding.UTF8.GetBytes("Von draussen"))
+        Ui(Sub()
+               Markiere("Einleitung</p>", 0)
+               Haupt.ToolStripButtonPaste.PerformClick()
+           End Sub)
+        Assert.Contains("<p>Von draussenEinleitung</p>", Seite())
+    End Sub
+
+    ''' <summary>Puts data on the X clipboard as another program does.</summary>
+    Private Shared Sub Xclip(ByVal Argumente As String, ByVal Daten As Byte())
+        Using p = Process.Start(New ProcessStartInfo("xclip", "-selection clipboard " & Argumente) With {.UseShellExecute = False, .RedirectStandardInput = True})
+            p.StandardInput.BaseStream.Write(Daten, 0, Daten.Length)
+            p.StandardInput.Close()
+            p.WaitForExit()
+        End Using
     End Sub
 
     <Fact>
@@ -198,7 +214,7 @@ Public Class EditorTest
         Assert.Contains("<p><img src=""" & Bild.Replace("/", "\") & """></p>", Seite())
         ' Ein lokales Bild braucht beim Einfügen keine Web-Adresse; Entf bietet an, die Datei zu löschen.
         Tun(Sub()
-                Clipboard.SetText("Text")
+                Xclip("-i", Text.Encoding.UTF8.GetBytes("Text"))
                 Markiere("</body>", 0)
                 Haupt.ToolStripButtonPaste.PerformClick()
                 Markiere("<img src=""" & Bild.Replace("/", "\") & """>")
@@ -206,6 +222,20 @@ Public Class EditorTest
             End Sub, Knopf("No"))
         Assert.Contains("Text</body>", Seite())
         Assert.False(IO.File.Exists(Bild))
+        ' Ein Bild aus einem anderen Programm wird als JPEG in Bilder gespeichert.
+        Dim Png As New IO.MemoryStream
+        Using b As New Drawing.Bitmap(3, 2)
+            b.Save(Png, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Xclip("-t image/png -i", Png.ToArray())
+        Dim Vorher = IO.Directory.GetFiles(Eigene & "Bilder", "B*.jpg")
+        Ui(Sub()
+               Markiere("</body>", 0)
+               Haupt.ToolStripButtonPaste.PerformClick()
+           End Sub)
+        Dim Neu = IO.Directory.GetFiles(Eigene & "Bilder", "B*.jpg").Except(Vorher).Single()
+        Assert.Equal(New Drawing.Size(3, 2), Drawing.Image.FromFile(Neu).Size)
+        Assert.Contains("<img src=""" & PfadBilder & IO.Path.GetFileName(Neu) & """ border=""0"" >", Seite())
     End Sub
 
     <Fact>
