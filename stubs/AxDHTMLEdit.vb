@@ -2,7 +2,8 @@
 ' that cannot run here. It shows the page's HTML source in a multi-line text box and carries out
 ' each command the program calls as an edit of that source. Everything is synchronous, so Busy is
 ' always False. The DOM objects below (Dokument, Koerper, ...) are reached late bound, as the
-' program reaches the control's document object.
+' program reaches the control's document object. PrintDocument prints the page's text through
+' System.Drawing.Printing; the printer is a device, for which a CUPS queue stands in (README).
 Imports System.Text.RegularExpressions
 Imports DHTMLEDLib
 
@@ -104,8 +105,36 @@ Namespace AxDHTMLEDLib
             DocumentHTML = IO.File.ReadAllText(Pfad)
         End Sub
 
-        ''' <summary>The printer is a device: nothing is printed.</summary>
+        ''' <summary>
+        ''' Prints the page's text, line by line and page by page, on the printer chosen in a print
+        ''' dialog (withUI True; Cancel prints nothing) or on the default one, under the page's title
+        ''' at the top of each page. The print job is named after the title too (Mono 6.8 loses the
+        ''' name on the way to CUPS). The printer is a device: here a CUPS queue stands in (README).
+        ''' </summary>
         Public Sub PrintDocument(Optional ByVal withUI As Object = Nothing)
+            Using Druck As New Drawing.Printing.PrintDocument With {.DocumentName = DOM.title}
+                If CBool(withUI) Then
+                    Using d As New PrintDialog With {.Document = Druck}
+                        If d.ShowDialog() <> DialogResult.OK Then Exit Sub
+                    End Using
+                End If
+                Dim Zeilen = DOM.body.createTextRange().text.Split({vbCrLf, vbLf}, StringSplitOptions.None)
+                Dim i = 0
+                AddHandler Druck.PrintPage, Sub(sender As Object, e As Drawing.Printing.PrintPageEventArgs)
+                                                Using Schrift As New Font(FontFamily.GenericSansSerif, 10)
+                                                    ' Der Titel steht oben auf jeder Seite, wie im Kopf des Ausdrucks des Steuerelements.
+                                                    e.Graphics.DrawString(Druck.DocumentName, Schrift, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top)
+                                                    Dim y As Single = e.MarginBounds.Top + 2 * Schrift.GetHeight(e.Graphics)
+                                                    Do While i < Zeilen.Length AndAlso y + Schrift.GetHeight(e.Graphics) <= e.MarginBounds.Bottom
+                                                        e.Graphics.DrawString(Zeilen(i), Schrift, Brushes.Black, e.MarginBounds.Left, y)
+                                                        y += Schrift.GetHeight(e.Graphics)
+                                                        i += 1
+                                                    Loop
+                                                End Using
+                                                e.HasMorePages = i < Zeilen.Length
+                                            End Sub
+                Druck.Print()
+            End Using
         End Sub
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit

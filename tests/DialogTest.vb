@@ -79,12 +79,37 @@ Public Class DialogTest
         End Try
     End Sub
 
+    ''' <summary>Prints into the CUPS queue that stands in for the printer; cups-pdf writes to ~/PDF of the user.</summary>
     <Fact>
     Public Sub Job25_Drucken_und_Seite_einrichten()
-        Ui(Sub() NeuesBuch())
-        Ui(Sub() Haupt.DruckenToolStripMenuItem.PerformClick())
-        Assert.Equal("Einleitung", Ui(Function() Haupt.AxDHTMLEdit1.DOM.title))
-        Tun(Sub() Haupt.SeiteEinrichtenToolStripMenuItem.PerformClick(), Sub(f) f.Close())
+        Dim Heim = Process.Start(New ProcessStartInfo("sh", "-c ""getent passwd $(id -un) | cut -d: -f6""") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Trim()
+        IO.Directory.CreateDirectory(Heim & "/PDF")
+        Dim Vorher = IO.Directory.GetFiles(Heim & "/PDF")
+        Ui(Sub()
+               NeuesBuch()
+               RText(1) = RText(1).Replace("&nbsp;", "Nicht dieses")
+               Haupt.ToolStripButtonNewCap.PerformClick()
+               RText(2) = RText(2).Replace("&nbsp;", "Reiseplan nach Rom")
+               Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0).Nodes(0)
+               Haupt.TreeView1.SelectedNode.Text = "Reiseplanung"
+               Ausloesen(Haupt.TreeView1, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(Haupt.TreeView1.SelectedNode, MouseButtons.Left, 1, 0, 0))
+           End Sub)
+        Tun(Sub() Haupt.DruckenToolStripMenuItem.PerformClick(), Sub(f) f.AcceptButton.PerformClick())
+        Dim Ende = Now.AddSeconds(30)
+        Do While IO.Directory.GetFiles(Heim & "/PDF").Except(Vorher).Count = 0 And Now < Ende
+            Threading.Thread.Sleep(200)
+        Loop
+        Dim Pdf = IO.Directory.GetFiles(Heim & "/PDF").Except(Vorher).Single()
+        Threading.Thread.Sleep(1000)
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim Text = p.StandardOutput.ReadToEnd()
+        Assert.StartsWith("Reiseplanung", Text)
+        Assert.Contains("Reiseplan nach Rom", Text)
+        Assert.DoesNotContain("Nicht dieses", Text)
+        Tun(Sub() Haupt.DruckenToolStripMenuItem.PerformClick(), Sub(f) f.CancelButton.PerformClick())
+        Threading.Thread.Sleep(3000)
+        Assert.Single(IO.Directory.GetFiles(Heim & "/PDF").Except(Vorher))
+        Tun(Sub() Haupt.SeiteEinrichtenToolStripMenuItem.PerformClick(), Sub(f) f.AcceptButton.PerformClick())
     End Sub
 
     <Fact>

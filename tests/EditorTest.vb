@@ -69,9 +69,9 @@ Public Class EditorTest
                NeuesBuch()
                Bearbeiten()
                Markiere("&nbsp;", 0)
-               Haupt.DruckenToolStripMenuItem.PerformClick()
-               Quelle.SelectedText = "Notiz"
            End Sub)
+        Tun(Sub() Haupt.DruckenToolStripMenuItem.PerformClick(), Sub(f) f.CancelButton.PerformClick())
+        Ui(Sub() Quelle.SelectedText = "Notiz")
         Assert.Contains("<title>Einleitung</title>", Seite())
         Assert.Contains("<p>Notiz&nbsp;</p>", Seite())
     End Sub
