@@ -209,7 +209,10 @@ Partial Public Class frmMain
                 End If
                 ' Dateiname held the backup path above and must point back to the book itself.
                 Dateiname = AutoDatei
+                Dim Passwort As String = VPwt
                 LadeDatei(AutoDatei, TreeView1)
+                ' A cancelled password prompt leaves the new, unnamed book with its password.
+                If VPwtAbbruch Then Dateiname = "" : VPwt = Passwort
                 Me.Refresh()
             Else
                 ' "Keine ausgewählt" is the setting value for no template, which gives an empty
@@ -254,7 +257,9 @@ Partial Public Class frmMain
             End If
             ' A passed file that does not exist is ignored without a message.
             If Dir(Dateiname) <> "" Then
+                Dim Passwort As String = VPwt
                 LadeDatei(Dateiname, TreeView1)
+                If VPwtAbbruch Then Dateiname = "" : VPwt = Passwort
                 Me.Refresh()
             End If
         End If

@@ -57,6 +57,8 @@ Partial Public Class frmMain
         ToNode.Parent.Expand()
         TreeView1.SelectedNode = FromNode
         TreeView1.SelectedNode.EnsureVisible()
+        SaveIt = True
+        ToolbarUpdate()
     End Sub
 
     ''' <summary>
@@ -103,6 +105,8 @@ Partial Public Class frmMain
             ToNode.Parent.Expand()
             TreeView1.SelectedNode = ToNode
         End If
+        SaveIt = True
+        ToolbarUpdate()
     End Sub
 
     Private Sub Form1_MenuComplete(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MenuComplete
@@ -353,6 +357,9 @@ Partial Public Class frmMain
                 .ValidateNames = True
                 If .ShowDialog() = DialogResult.OK Then
                     .FileName = Replace(.FileName, "/", "\")
+                    ' Name and password of the book shown now, kept if the password prompt is cancelled.
+                    Dim Buch As String = Dateiname, Passwort As String = VPwt
+                    VPwtAbbruch = False
                     Try
                         If Dir(.FileName) <> "" Then
                             ' Vor dem Überschreiben erst eine Kopie anlegen
@@ -374,6 +381,7 @@ Partial Public Class frmMain
                         ' file, which Save writes to.
                         Dateiname = .FileName
                         LadeDatei(.FileName, TreeView1)
+                        If VPwtAbbruch Then Dateiname = Buch : VPwt = Passwort
                         ' Search results belong to the previously loaded book, so they are
                         ' cleared.
                         ListView1.Items.Clear()

@@ -218,6 +218,8 @@ Partial Public Class frmMain
 
         ' Success and failure both store the resulting editor HTML in the current entry's slot.
         RText(RTextPtr) = AxDHTMLEdit1.DocumentHTML
+        SaveIt = True
+        ToolbarUpdate()
 
     End Sub
 
@@ -257,7 +259,7 @@ Partial Public Class frmMain
                   Format(KapCount, "#,##0") & " Kapitel" & vbCr & _
                   Format(DokCount, "#,##0") & " Dokument(e)" & vbCr
         If Len(Dateiname) > 0 Then
-            StrTemp = StrTemp & vbCr & "Dateigröße: " & Format(DateiLänge, "##,###,###,##0") & " Bytes"
+            StrTemp = StrTemp & vbCr & "Dateigröße: " & Format(FileLen(Dateiname), "##,###,###,##0") & " Bytes"
         End If
 
         MsgBox(StrTemp, MsgBoxStyle.Information, Title:="Eigenschaften")
@@ -659,6 +661,8 @@ Partial Public Class frmMain
                 End If
             End With
             If Not TreeView1.SelectedNode.IsExpanded Then TreeView1.SelectedNode.Expand()
+            SaveIt = True
+            ToolbarUpdate()
         End If
 
     End Sub

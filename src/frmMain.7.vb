@@ -194,8 +194,8 @@ Partial Public Class frmMain
         ContextMenuStrip1.Show(AxDHTMLEdit1, e.xPos, AxDHTMLEdit1.DOM.parentWindow.[event].y)
     End Sub
     'MenüBar CM
-    Private Sub BearbeitenToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles BearbeitenToolStripMenuItem.MouseEnter
-        ' These states are recomputed each time the mouse enters the menu, so they follow the
+    Private Sub BearbeitenToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles BearbeitenToolStripMenuItem.MouseEnter, BearbeitenToolStripMenuItem.DropDownOpening
+        ' These states are recomputed each time the mouse enters the menu or it opens, so they follow the
         ' current editor and tree state.
         If EditorActive Then
             AusschneidenToolStripMenuItem.Enabled = True
@@ -244,7 +244,7 @@ Partial Public Class frmMain
         End If
     End Sub
     'MenüBar CM
-    Private Sub EinfügenToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles EinfügenToolStripMenuItem.MouseEnter
+    Private Sub EinfügenToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles EinfügenToolStripMenuItem.MouseEnter, EinfügenToolStripMenuItem.DropDownOpening
         If EditorActive Then
             BildToolStripMenuItem.Enabled = True
             HyperlinkToolStripMenuItem.Enabled = True
@@ -284,7 +284,7 @@ Partial Public Class frmMain
         End If
     End Sub
     'MenüBar CM
-    Private Sub DateiToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateiToolStripMenuItem.MouseEnter
+    Private Sub DateiToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateiToolStripMenuItem.MouseEnter, DateiToolStripMenuItem.DropDownOpening
         ' Import is available only while editing, export only outside it.
         If EditorActive Then
             ImportierenToolStripMenuItem.Enabled = True
@@ -295,7 +295,7 @@ Partial Public Class frmMain
         End If
     End Sub
     'MenüBar CM
-    Private Sub AnsichtToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles AnsichtToolStripMenuItem.MouseEnter
+    Private Sub AnsichtToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles AnsichtToolStripMenuItem.MouseEnter, AnsichtToolStripMenuItem.DropDownOpening
         If EditorActive Then
             SchriftformatierungEntfernenToolStripMenuItem.Enabled = True
             HyperlinkEntfernenToolStripMenuItem.Enabled = True

@@ -14,11 +14,11 @@ Friend Class frmSuchenErsetzen
 		Suchtext = Text1.Text
 		Repltext = Text2.Text
 		Dim Erfolg As Boolean
+		' One range over the whole body: after each replacement it lies behind the replaced text,
+		' so each pass searches on from there and never finds its own replacement again.
+		range = frmMain.AxDHTMLEdit1.DOM.body.createtextrange
 		While True
 			
-			' Each pass builds a new range over the whole body, so the search always restarts at
-			' the top of the document.
-			range = frmMain.AxDHTMLEdit1.DOM.body.createtextrange
 			' TextRange.FindText(...)
 			If AuswahlSE1 And AuswahlSE2 Then
 				' Flags: 2 matches whole words only, 4 matches case, 6 does both; a count of 1
@@ -42,7 +42,6 @@ Friend Class frmSuchenErsetzen
 				Sleep(15)
 				SaveIt = True
 				Erfolg = True
-				Dim x As Short = range.Move("character", Len(Repltext))
 			Else
 				' Erfolg picks the closing message: it is set only once at least one replacement
 				' was made.

@@ -84,9 +84,11 @@ Public Class BuchTest
                RText(2) = "Seite zwei"
                Haupt.ToolStripButtonCopy.PerformClick()
                Waehle("K00011")
+               SaveIt = False
                Haupt.Einfügen1ToolStripMenuItem1.PerformClick()
            End Sub)
         Assert.Equal("Neues Dokument=K00023,Neues Dokument=K00033", Baum())
+        Assert.True(Ui(Function() SaveIt And Haupt.ToolStripButtonSave.Enabled))
         Assert.Equal("Seite zwei", RText(3))
     End Sub
 
@@ -97,11 +99,17 @@ Public Class BuchTest
                Haupt.ToolStripButtonNewCap.PerformClick()
                Haupt.ToolStripButtonNewDoc.PerformClick()
                Waehle("K00033")
+               SaveIt = False
                Haupt.ToolStripButtonUp.PerformClick()
            End Sub)
         Assert.Equal("Neues Dokument=K00033,Neues Kapitel=K00022", Baum())
-        Ui(Sub() Haupt.ToolStripButtonDown.PerformClick())
+        Assert.True(Ui(Function() SaveIt And Haupt.ToolStripButtonSave.Enabled))
+        Ui(Sub()
+               SaveIt = False
+               Haupt.ToolStripButtonDown.PerformClick()
+           End Sub)
         Assert.Equal("Neues Kapitel=K00022,Neues Dokument=K00033", Baum())
+        Assert.True(SaveIt)
         ' Strg+Ziehen: auf ein Kapitel (wird Kind), auf ein Dokument (davor), ins Leere (oberste Ebene).
         Dim Ablegen = Sub(Name As String, Ziel As String)
                           Dim Knoten = Haupt.TreeView1.Nodes.Find(Name, True)(0)

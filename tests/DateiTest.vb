@@ -88,12 +88,16 @@ Public Class DateiTest
         Ui(Sub()
                DateiSpeichern(Ordner & "Geheim.bme")
                NeuesBuch()
+               Dateiname = Ordner & "Reise.bme"
            End Sub)
         Dim Meldung As New List(Of String)
         Tun(Sub() Haupt.ToolStripButtonOpen.PerformClick(), Datei(Ordner & "Geheim.bme"), Passwort("falsch"), Knopf("OK", Meldung),
             Sub(f) CType(f, frmVPwt).AbbrechenButton.PerformClick())
         Assert.Equal("Ungültiges Passwort. Bitte versuchen Sie es noch einmal!", Meldung(0))
         Assert.Equal(0, Ui(Function() Haupt.TreeView1.Nodes(0).Nodes.Count))
+        ' Das gezeigte Buch behält seinen Namen und sein Passwort.
+        Assert.Equal(Ordner & "Reise.bme", Dateiname)
+        Assert.Equal(New String(Chr(11), 20), VPwt)
         Tun(Sub() Haupt.ToolStripButtonOpen.PerformClick(), Datei(Ordner & "Geheim.bme"), Passwort("geheim"))
         Assert.Equal("K00022", Ui(Function() Haupt.TreeView1.SelectedNode.Name))
     End Sub

@@ -120,6 +120,26 @@ Public Class DialogTest
         Next
     End Sub
 
+    ''' <summary>A menu opened with Alt+letter switches its items as the mouse does.</summary>
+    <Fact>
+    Public Sub Menues_ueber_die_Tastatur_wie_mit_der_Maus()
+        Dim Punkte = Ui(Function() Haupt.BearbeitenToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).ToArray())
+        Dim Vorher = Punkte.Select(Function(p) p.Enabled).ToArray()
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.KapitelOderDokumentLöschenToolStripMenuItem.Enabled = True
+               Haupt.BearbeitenToolStripMenuItem.ShowDropDown()
+           End Sub)
+        Assert.False(Ui(Function() Haupt.KapitelOderDokumentLöschenToolStripMenuItem.Enabled))
+        ' Die anderen Tests klicken die Menüpunkte, ohne das Menü zu öffnen.
+        Ui(Sub()
+               Haupt.BearbeitenToolStripMenuItem.HideDropDown()
+               For i = 0 To Punkte.Length - 1
+                   Punkte(i).Enabled = Vorher(i)
+               Next
+           End Sub)
+    End Sub
+
     <Fact>
     Public Sub Job26_Eigenschaften_zaehlen_Kapitel_und_Dokumente()
         Ui(Sub()
@@ -127,12 +147,13 @@ Public Class DialogTest
                Haupt.ToolStripButtonNewCap.PerformClick()
                Haupt.ToolStripButtonNewCap.PerformClick()
                Haupt.ToolStripButtonNewDoc.PerformClick()
-               Dateiname = "x.bme"
+               Dateiname = IO.Path.GetTempFileName()
+               DateiSpeichern(Dateiname)
            End Sub)
         Dim Meldung As New List(Of String)
         Tun(Sub() Haupt.EigenschaftenToolStripMenuItem.PerformClick(), Knopf("OK", Meldung))
         Assert.Contains("1 Einleitung" & vbCr & "2 Kapitel" & vbCr & "1 Dokument(e)", Meldung(0))
-        Assert.Contains("Dateigröße: ", Meldung(0))
+        Assert.Contains("Dateigröße: " & Format(FileLen(Dateiname), "##,###,###,##0") & " Bytes", Meldung(0))
     End Sub
 
     <Fact>

@@ -303,18 +303,23 @@ Public Class EditorTest
             End Sub)
         Assert.Equal("Hinweis", Titel)
         Dim Meldung As New List(Of String)
+        ' Die Ersetzung enthält den Suchtext, und ein Treffer folgt direkt auf den anderen.
+        Ui(Sub()
+               Markiere("&nbsp;")
+               Quelle.SelectedText = "Hund HundHund"
+           End Sub)
         Tun(Sub() Haupt.SuchenUndErsetzenToolStripMenuItem.PerformClick(),
             Sub(f)
                 Dim d = CType(f, frmSuchenErsetzen)
-                d.Text1.Text = "Einleitung"
-                d.Text2.Text = "Vorwort"
+                d.Text1.Text = "Hund"
+                d.Text2.Text = "Hunde"
                 d.AlleButton.PerformClick()
                 d.AbbrechenButton.PerformClick()
             End Sub,
             Knopf("OK", Meldung))
         Assert.Equal("Das Ersetzen ist abgeschlossen.", Meldung(0))
-        Assert.Contains("<h2>Vorwort</h2>", Seite())
-        Assert.Contains("<h2>Vorwort</h2>", RText(1))
+        Assert.Contains("<p>Hunde HundeHunde</p>", Seite())
+        Assert.Contains("<p>Hunde HundeHunde</p>", RText(1))
     End Sub
 End Class
 

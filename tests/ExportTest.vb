@@ -130,5 +130,6 @@ Public Class ExportTest
         Server.Stop()
         Assert.True(IO.File.Exists(Eigene & "Bilder/Import.png"))
         Assert.Contains("<img src=""file://" & PfadBilder & "Import.png"">", RText(1))
+        Assert.True(SaveIt)
     End Sub
 End Class
