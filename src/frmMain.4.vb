@@ -288,7 +288,6 @@ Partial Public Class frmMain
             FileOpen(x, file_name, OpenMode.Input)
             txt = InputString(x, CInt(LOF(x)))
             FileClose(x)
-            DateiLänge = Len(txt)
             ShowThisOne = ""
 
             ' Only the first eight characters identify the file; both format tags are read by the

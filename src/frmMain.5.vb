@@ -4,10 +4,6 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Size in bytes shown under Properties, and only when the file has a name.
-    ''' </summary>
-    Private DateiLänge As Integer
-    ''' <summary>
     ''' NodeKopie and NodeRText are set by Copy in the tree and read by Paste; they persist until
     ''' the next copy.
     ''' </summary>
