@@ -195,8 +195,8 @@ Partial Public Class frmMain
     End Sub
     'MenüBar CM
     Private Sub BearbeitenToolStripMenuItem_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles BearbeitenToolStripMenuItem.MouseEnter, BearbeitenToolStripMenuItem.DropDownOpening
-        ' These states are recomputed each time the mouse enters the menu or it opens, so they follow the
-        ' current editor and tree state.
+        ' These states are recomputed each time the mouse enters the menu or it opens, so they
+        ' follow the current editor and tree state.
         If EditorActive Then
             AusschneidenToolStripMenuItem.Enabled = True
             KopierenToolStripMenuItem.Enabled = True

@@ -124,10 +124,11 @@ Namespace AxDHTMLEDLib
                                                 Using Schrift As New Font(FontFamily.GenericSansSerif, 10)
                                                     ' Der Titel steht oben auf jeder Seite, wie im Kopf des Ausdrucks des Steuerelements.
                                                     e.Graphics.DrawString(Druck.DocumentName, Schrift, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top)
-                                                    Dim y As Single = e.MarginBounds.Top + 2 * Schrift.GetHeight(e.Graphics)
-                                                    Do While i < Zeilen.Length AndAlso y + Schrift.GetHeight(e.Graphics) <= e.MarginBounds.Bottom
+                                                    Dim Zeile = Schrift.GetHeight(e.Graphics)
+                                                    Dim y As Single = e.MarginBounds.Top + 2 * Zeile
+                                                    Do While i < Zeilen.Length AndAlso y + Zeile <= e.MarginBounds.Bottom
                                                         e.Graphics.DrawString(Zeilen(i), Schrift, Brushes.Black, e.MarginBounds.Left, y)
-                                                        y += Schrift.GetHeight(e.Graphics)
+                                                        y += Zeile
                                                         i += 1
                                                     Loop
                                                 End Using
