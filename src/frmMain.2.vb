@@ -147,9 +147,9 @@ Partial Public Class frmMain
             AutoLaden = GetSetting(My.Application.Info.AssemblyName, "Options", "AutoLaden", 1)
             AutoDatei = GetSetting(My.Application.Info.AssemblyName, "Options", "AutoDatei", "")
 
-            PfadVorlagen = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal) & "\BookME\Formatvorlagen\"
+            PfadVorlagen = Replace(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal), "/", "\") & "\BookME\Formatvorlagen\"
             PfadDateien = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal) & "\BookME\"
-            PfadBilder = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal) & "\BookME\Bilder\"
+            PfadBilder = Replace(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal), "/", "\") & "\BookME\Bilder\"
 
             ' This writes the settings file, so later starts take the ReadIni branch.
             WriteIni()

@@ -236,6 +236,13 @@ Public Class EditorTest
         Dim Neu = IO.Directory.GetFiles(Eigene & "Bilder", "B*.jpg").Except(Vorher).Single()
         Assert.Equal(New Drawing.Size(3, 2), Drawing.Image.FromFile(Neu).Size)
         Assert.Contains("<img src=""" & PfadBilder & IO.Path.GetFileName(Neu) & """ border=""0"" >", Seite())
+        ' Dieses Bild ist lokal: Text danach einzufügen fragt nach keiner Web-Adresse.
+        Xclip("-i", Text.Encoding.UTF8.GetBytes("Mehr"))
+        Ui(Sub()
+               Markiere("</body>", 0)
+               Haupt.ToolStripButtonPaste.PerformClick()
+           End Sub)
+        Assert.Contains("Mehr</body>", Seite())
     End Sub
 
     <Fact>
