@@ -122,8 +122,8 @@ Module Module1
     Private Sub AllChildren(ByRef n As TreeNode, ByRef daten As String, _
        ByRef eos As String)
         Dim Child As TreeNode
-        ' The top-level node K00011 has no Parent, so K00000 is written as its parent name.
-        If n.Name = "K00011" Then                   ' trotz der Logik Root
+        ' A top-level node has no Parent, so K00000 is written as its parent name.
+        If n.Parent Is Nothing Then                 ' trotz der Logik Root
             daten = daten + n.Text + Chr(9) + "K00000" + n.Name + RText(Val(Mid$(n.Name, 2, 4))) + eos
         Else
             daten = daten + n.Text + Chr(9) + n.Parent.Name + n.Name + RText(Val(Mid$(n.Name, 2, 4))) + eos

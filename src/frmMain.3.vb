@@ -518,7 +518,7 @@ Partial Public Class frmMain
         End If
         dropNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
         ' Das Zielobjekt
-        targetNode = TreeView1.SelectedNode
+        targetNode = TreeView1.GetNodeAt(TreeView1.PointToClient(New Point(e.X, e.Y)))
         ' Das alte Objekt aus seiner bisherigen Position nehmen:
         dropNode.Remove()
         ' Das ausgewählte Objekt wird dem Zielobjekt hinzugefügt:
@@ -605,7 +605,8 @@ Partial Public Class frmMain
         End If
         ' Zielobjekt ist nicht mit dem ausgewählten Objekt identisch, also ist der Bewegungsvorgang noch nicht
         ' abgeschlossen
-        TreeView1.SelectedNode = targetNode
+        ' Over empty space the selection stays: Mono's TreeView fails without a selected node.
+        If targetNode IsNot Nothing Then TreeView1.SelectedNode = targetNode
         dropNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
 
         ' Zielobjekt darf kein Unterobjekt des ausgewählten Objektes sein:

@@ -379,9 +379,10 @@ Partial Public Class frmMain
                 MA = sp + 2
                 If hr = False Then
                     ' Parents are searched through the whole tree, so each parent record has to
-                    ' come before its children; an unknown parent rejects the whole file.
+                    ' come before its children; an unknown parent rejects the whole file. K00000
+                    ' stands for the top level, where an entry dropped on empty space is saved.
                     found_nodes = TreeView1.Nodes.Find(laLink, True)
-                    If UBound(found_nodes) > -1 Then
+                    If UBound(found_nodes) > -1 Or laLink = "K00000" Then
                         new_node = New TreeNode
                         With new_node
                             .Text = laMist
@@ -389,7 +390,7 @@ Partial Public Class frmMain
                             .SelectedImageIndex = laBildSel
                             .Name = laName
                         End With
-                        found_nodes(0).Nodes.Add(new_node)
+                        If laLink = "K00000" Then TreeView1.Nodes.Add(new_node) Else found_nodes(0).Nodes.Add(new_node)
                     Else
                         Cursor.Current = Cursors.Default
                         MsgBox("Die zu öffnende BookME-Datei ist fehlerhaft !", MsgBoxStyle.OkOnly, "Hinweis")

@@ -93,7 +93,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job10_Verschieben_und_Ablegen()
+    Public Sub Job10_Nach_oben_und_unten_verschieben()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -110,23 +110,6 @@ Public Class BuchTest
            End Sub)
         Assert.Equal("Neues Kapitel=K00022,Neues Dokument=K00033", Baum())
         Assert.True(SaveIt)
-        ' Strg+Ziehen: auf ein Kapitel (wird Kind), auf ein Dokument (davor), ins Leere (oberste Ebene).
-        Dim Ablegen = Sub(Name As String, Ziel As String)
-                          Dim Knoten = Haupt.TreeView1.Nodes.Find(Name, True)(0)
-                          Haupt.TreeView1.SelectedNode = If(Ziel = "", Nothing, Haupt.TreeView1.Nodes.Find(Ziel, True)(0))
-                          Ausloesen(Haupt.TreeView1, "OnDragDrop", New DragEventArgs(New DataObject(Knoten), 9, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
-                      End Sub
-        Ui(Sub() Ablegen("K00033", "K00022"))
-        Assert.Equal("Neues Kapitel=K00022(K00033)", Baum())
-        Ui(Sub()
-               Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0)
-               Haupt.ToolStripButtonNewDoc.PerformClick()
-               Ablegen("K00022", "K00043")
-           End Sub)
-        Assert.Equal("Neues Kapitel=K00022(K00033),Neues Dokument=K00043", Baum())
-        Ui(Sub() Ablegen("K00043", ""))
-        Assert.Equal(2, Ui(Function() Haupt.TreeView1.Nodes.Count))
-        Assert.True(SaveIt)
     End Sub
 
     ''' <summary>Ctrl+drag with the real mouse and keyboard, as Mono hands them to the drag events.</summary>
@@ -134,7 +117,7 @@ Public Class BuchTest
     Public Sub Job10_Strg_Ziehen_mit_der_Maus()
         Dim Ziehen = Sub(Name As String, Ziel As String)
                          Dim p = Ui(Function() {Name, Ziel}.Select(Function(n)
-                                                                      Dim b = Haupt.TreeView1.Nodes.Find(n, True)(0).Bounds
+                                                                      Dim b = If(n = "", New Drawing.Rectangle(0, Haupt.TreeView1.ClientSize.Height - 30, 0, 20), Haupt.TreeView1.Nodes.Find(n, True)(0).Bounds)
                                                                       Return Haupt.TreeView1.PointToScreen(New Drawing.Point(b.X + 10, b.Y + b.Height \ 2))
                                                                   End Function).ToArray())
                          Process.Start("xdotool", String.Format("keydown ctrl mousemove {0} {1} mousedown 1 sleep 0.3 mousemove {2} {3} sleep 0.3 mousemove {4} {5} sleep 0.3 mousemove {6} {7} sleep 0.5 mouseup 1 keyup ctrl",
@@ -157,9 +140,16 @@ Public Class BuchTest
            End Sub)
         Ziehen("K00043", "K00033")
         Assert.Equal("Neues Kapitel=K00022(K00043,K00033)", Baum())
-        Dim Datei = IO.Path.GetTempFileName()
-        Ui(Sub() DateiSpeichern(Datei))
-        Assert.Contains("Neues Dokument" & vbTab & "K00022K00043", IO.File.ReadAllText(Datei))
+        ' Im Leeren abgelegt, steht das Dokument auf oberster Ebene.
+        SaveIt = False
+        Ziehen("K00043", "")
+        Assert.Equal("Neues Kapitel=K00022(K00033)", Baum())
+        Assert.True(SaveIt)
+        Dim Buch = IO.Path.GetTempFileName()
+        Ui(Sub() DateiSpeichern(Buch))
+        Assert.Contains("Neues Dokument" & vbTab & "K00000K00043", IO.File.ReadAllText(Buch))
+        Tun(Sub() Haupt.OeffnenToolStripMenuItem.PerformClick(), Datei(Buch))
+        Assert.Equal("K00011,K00043", Ui(Function() String.Join(",", Haupt.TreeView1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))))
     End Sub
 
     <Fact>
