@@ -131,12 +131,17 @@ Public Class EditorTest
         Ui(Sub() Haupt.ToolStripButtonRedo.PerformClick())
         Assert.Contains("<p>Einleitung</p>", Seite())
         ' Text aus einem anderen Programm.
-        Xclip("-i", Text.Encoding.UTF8.GetBytes("Von draussen"))
+        FremdenTextEinfuegen("Von draussen", "Einleitung</p>")
+        Assert.Contains("<p>Von draussenEinleitung</p>", Seite())
+    End Sub
+
+    ''' <summary>Pastes text that another program copied right before Stelle.</summary>
+    Private Shared Sub FremdenTextEinfuegen(ByVal Inhalt As String, ByVal Stelle As String)
+        Xclip("-i", Text.Encoding.UTF8.GetBytes(Inhalt))
         Ui(Sub()
-               Markiere("Einleitung</p>", 0)
+               Markiere(Stelle, 0)
                Haupt.ToolStripButtonPaste.PerformClick()
            End Sub)
-        Assert.Contains("<p>Von draussenEinleitung</p>", Seite())
     End Sub
 
     ''' <summary>Puts data on the X clipboard as another program does.</summary>
@@ -237,11 +242,7 @@ Public Class EditorTest
         Assert.Equal(New Drawing.Size(3, 2), Drawing.Image.FromFile(Neu).Size)
         Assert.Contains("<img src=""" & PfadBilder & IO.Path.GetFileName(Neu) & """ border=""0"" >", Seite())
         ' Dieses Bild ist lokal: Text danach einzufügen fragt nach keiner Web-Adresse.
-        Xclip("-i", Text.Encoding.UTF8.GetBytes("Mehr"))
-        Ui(Sub()
-               Markiere("</body>", 0)
-               Haupt.ToolStripButtonPaste.PerformClick()
-           End Sub)
+        FremdenTextEinfuegen("Mehr", "</body>")
         Assert.Contains("Mehr</body>", Seite())
     End Sub
 
