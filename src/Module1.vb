@@ -13,6 +13,11 @@ Module Module1
         End If
     End Sub
 
+    ' Text als HTML: "&", "<" und ">" werden zu Entitäten, damit der Text erscheint, wie er dasteht.
+    Public Function TextAlsHtml(ByVal Text As String) As String
+        Return Replace(Replace(Replace(Text, "&", "&amp;"), "<", "&lt;"), ">", "&gt;")
+    End Function
+
     'Programm-Informationen
     Public FontNames(5) As String
     Public FontSizes(6) As String

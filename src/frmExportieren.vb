@@ -210,6 +210,8 @@ Friend Class frmExportieren
                                 ' backslash before the closing quote, so it has to run before
                                 ' backslashes are turned into slashes.
                                 datastream = PathChange(RText(RTextPtr), htmlPfad)
+                                ' The page lies beside the folder, so its pictures point into it.
+                                datastream = Replace(datastream, "src=""images\", "src=""" & Mid(htmlPfad, InStrRev(htmlPfad, "\", Len(htmlPfad) - 1) + 1) & "images\")
                                 datastream = International(datastream)
                                 datastream = InternalLink(datastream)
                                 datastream = VB.Replace(datastream, "\", "/")
@@ -239,7 +241,12 @@ Friend Class frmExportieren
                                 posBackslash = InStrRev(PfadundDatei.Text, ".")
                                 htmlPfad = VB.Left(PfadundDatei.Text, posBackslash - 1)
 
-                                If Dir(htmlPfad, FileAttribute.Directory) = "" Then MkDir(htmlPfad)
+                                ' The working folder is always a new one, since it is deleted with all it holds
+                                ' after the compile: a folder of that name that is already there stays untouched.
+                                Do While Dir(htmlPfad, FileAttribute.Directory) <> ""
+                                    htmlPfad = htmlPfad & "~"
+                                Loop
+                                MkDir(htmlPfad)
                                 If Dir(htmlPfad & "\images", FileAttribute.Directory) = "" Then MkDir(htmlPfad & "\images")
 
                                 htmlPfad = htmlPfad & "\"
@@ -271,7 +278,7 @@ Friend Class frmExportieren
 
                                 DatastreamSpeichern(htmlPfad & htmlFile)
 
-                                TOCstream = "<!DOCTYPE HTML PUBLIC ""-//IETF//DTD HTML//EN"">" & vbNewLine & "<HTML>" & vbNewLine & "<HEAD>" & vbNewLine & "<meta name=""GENERATOR"" content=""Microsoft&reg; HTML Help Workshop 4.1"">" & vbNewLine & "<!-- Sitemap 1.0 -->" & vbNewLine & "</HEAD><BODY>" & vbNewLine & "<OBJECT type=""text/site properties"">" & vbNewLine & "  <param name=""ImageType"" value=""Folder"">" & vbNewLine & "</OBJECT>" & vbNewLine & "<UL>" & vbNewLine & " <LI> <OBJECT type=""text/sitemap"">" & vbNewLine & " <param name=""Name"" value=""" & frmMain.TreeView1.SelectedNode.Text & """>" & vbNewLine & " <param name=""Local"" value=""" & "bme" & Format(z, "0000") & ".htm" & """>" & vbNewLine & " <param name=""ImageNumber"" value=""1"">" & vbNewLine & " </OBJECT>" & vbNewLine & " <UL>" & vbNewLine & vbNewLine & "</BODY></HTML>" & vbNewLine
+                                TOCstream = "<!DOCTYPE HTML PUBLIC ""-//IETF//DTD HTML//EN"">" & vbNewLine & "<HTML>" & vbNewLine & "<HEAD>" & vbNewLine & "<meta name=""GENERATOR"" content=""Microsoft&reg; HTML Help Workshop 4.1"">" & vbNewLine & "<!-- Sitemap 1.0 -->" & vbNewLine & "</HEAD><BODY>" & vbNewLine & "<OBJECT type=""text/site properties"">" & vbNewLine & "  <param name=""ImageType"" value=""Folder"">" & vbNewLine & "</OBJECT>" & vbNewLine & "<UL>" & vbNewLine & " <LI> <OBJECT type=""text/sitemap"">" & vbNewLine & " <param name=""Name"" value=""" & frmMain.TreeView1.SelectedNode.Text & """>" & vbNewLine & " <param name=""Local"" value=""" & "bme" & Format(z, "0000") & ".htm" & """>" & vbNewLine & " <param name=""ImageNumber"" value=""1"">" & vbNewLine & " </OBJECT>" & vbNewLine & "</UL>" & vbNewLine & "</BODY></HTML>" & vbNewLine
                                 datastream = TOCstream
                                 DatastreamSpeichern(htmlPfad & "Table of Contents.hhc")
 
@@ -300,7 +307,7 @@ Friend Class frmExportieren
                                     If Pos > 0 Then
                                         datastream = VB.Left(Pfad, Pos) & vbNewLine
                                     Else
-                                        datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""""Content-Type"""" content=""""text/html; charset=windows-1252"""">" & vbNewLine & "<meta http-equiv=""""Content-Language"""" content=""""de-at"""">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
+                                        datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""Content-Type"" content=""text/html; charset=windows-1252"">" & vbNewLine & "<meta http-equiv=""Content-Language"" content=""de-at"">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
                                     End If
                                 Else
                                     Pos = InStr(Pfad, "<body")
@@ -309,10 +316,10 @@ Friend Class frmExportieren
                                         If Pos > 0 Then
                                             datastream = VB.Left(Pfad, Pos) & vbNewLine
                                         Else
-                                            datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""""Content-Type"""" content=""""text/html; charset=windows-1252"""">" & vbNewLine & "<meta http-equiv=""""Content-Language"""" content=""""de-at"""">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
+                                            datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""Content-Type"" content=""text/html; charset=windows-1252"">" & vbNewLine & "<meta http-equiv=""Content-Language"" content=""de-at"">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
                                         End If
                                     Else
-                                        datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""""Content-Type"""" content=""""text/html; charset=windows-1252"""">" & vbNewLine & "<meta http-equiv=""""Content-Language"""" content=""""de-at"""">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
+                                        datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""Content-Type"" content=""text/html; charset=windows-1252"">" & vbNewLine & "<meta http-equiv=""Content-Language"" content=""de-at"">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
                                     End If
                                 End If
 
@@ -681,6 +688,8 @@ Friend Class frmExportieren
 
             z = VB.Val(VB.Mid(Kapitel.Name, 2, 4))
             datastream = PathChange(RText(z), htmlPfad)
+            ' This page lies beside the folder, so its pictures and internal links point into it.
+            datastream = Replace(Replace(InternalLink(datastream), "src=""images\", "src=""" & htmlFile & "images\"), "href=""bme", "href=""" & htmlFile & "bme")
 
             ' CompareMethod.Text makes the tag search case-insensitive.
             Pos = InStr(1, datastream, "</body>", CompareMethod.Text)
@@ -805,7 +814,12 @@ Friend Class frmExportieren
                 htmlPfad = VB.Left(PfadundDatei.Text, Pos - 1)
             End If
 
-            If Dir(htmlPfad, FileAttribute.Directory) = "" Then MkDir(htmlPfad)
+            ' The working folder is always a new one, since it is deleted with all it holds
+            ' after the compile: a folder of that name that is already there stays untouched.
+            Do While Dir(htmlPfad, FileAttribute.Directory) <> ""
+                htmlPfad = htmlPfad & "~"
+            Loop
+            MkDir(htmlPfad)
             If Dir(htmlPfad & "\images", FileAttribute.Directory) = "" Then MkDir(htmlPfad & "\images")
 
             Pos = InStrRev(htmlPfad, "\")
@@ -916,7 +930,7 @@ Friend Class frmExportieren
                 If Pos > 0 Then
                     datastream = VB.Left(Pfad, Pos) & vbNewLine
                 Else
-                    datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""""Content-Type"""" content=""""text/html; charset=windows-1252"""">" & vbNewLine & "<meta http-equiv=""""Content-Language"""" content=""""de-at"""">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
+                    datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""Content-Type"" content=""text/html; charset=windows-1252"">" & vbNewLine & "<meta http-equiv=""Content-Language"" content=""de-at"">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
                 End If
             Else
                 Pos = InStr(Pfad, "<body")
@@ -925,10 +939,10 @@ Friend Class frmExportieren
                     If Pos > 0 Then
                         datastream = VB.Left(Pfad, Pos) & vbNewLine
                     Else
-                        datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""""Content-Type"""" content=""""text/html; charset=windows-1252"""">" & vbNewLine & "<meta http-equiv=""""Content-Language"""" content=""""de-at"""">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
+                        datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""Content-Type"" content=""text/html; charset=windows-1252"">" & vbNewLine & "<meta http-equiv=""Content-Language"" content=""de-at"">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
                     End If
                 Else
-                    datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""""Content-Type"""" content=""""text/html; charset=windows-1252"""">" & vbNewLine & "<meta http-equiv=""""Content-Language"""" content=""""de-at"""">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
+                    datastream = "<html>" & vbNewLine & "<head>" & vbNewLine & "<meta http-equiv=""Content-Type"" content=""text/html; charset=windows-1252"">" & vbNewLine & "<meta http-equiv=""Content-Language"" content=""de-at"">" & vbNewLine & "<title></title>" & vbNewLine & "</head>" & vbNewLine & "<body>" & vbNewLine
                 End If
             End If
 
@@ -1030,7 +1044,7 @@ Friend Class frmExportieren
                     End If
 
                     Inhalt = PathChange(RText(VB.Val(VB.Mid(_enum.Name, 2, 4))), Pfad)
-                    Inhalt = InternalLink(Inhalt)
+                    Inhalt = InternalLinkChm(Inhalt)
                     Inhalt = VB.Replace(Inhalt, "\", "/")
 
                     hProg = FreeFile()
@@ -1175,15 +1189,16 @@ Friend Class frmExportieren
                 Datei = quelle
             End If
 
-            ' An img source without a backslash ends the whole scan, so later images in the same
-            ' text are left unchanged.
+            ' Only a source with a backslash of its own names a local file; any other, such as a web
+            ' address, is left as it is and the scan goes on with the next image.
             SlashPos = InStrRev(temp, "\", z, CompareMethod.Binary)
-            If SlashPos = 0 Then Exit While
-            DELPath = Mid(temp, SlashPos, z - SlashPos)
+            If SlashPos > Pos Then
+                DELPath = Mid(temp, SlashPos, z - SlashPos)
 
-            If Dir(Datei, FileAttribute.Normal) <> "" Then
-                My.Computer.FileSystem.CopyFile(Datei, Pfad & "images" & DELPath, True)
-                temp = Replace(temp, quelle, "images" & DELPath)
+                If Dir(Datei, FileAttribute.Normal) <> "" Then
+                    My.Computer.FileSystem.CopyFile(Datei, Pfad & "images" & DELPath, True)
+                    temp = Replace(temp, quelle, "images" & DELPath)
+                End If
             End If
 
             ' The next search starts five characters after the src= just handled, which keeps the
@@ -1377,6 +1392,7 @@ Friend Class frmExportieren
         Stream.Open()
         iMsg.DataSource.SaveToObject(Stream, "_Stream")
         Stream.SaveToFile(FilePath, ADODB.SaveOptionsEnum.adSaveCreateOverWrite)
+        Stream.Close()
 
     End Sub
 

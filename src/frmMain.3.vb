@@ -276,11 +276,11 @@ Partial Public Class frmMain
         SelObj = AxDHTMLEdit1.DOM.selection.createRange()
         ' Example: LinkNumber 42 gives the href "bookme:{{0042}}". Without a selection, LinkText
         ' becomes the link text. With a selection, only its plain text is kept and any formatting
-        ' inside it is replaced.
+        ' inside it is replaced. Either text is put in as text, so "<" and "&" stay as they are.
         If Len(SelObj.Text) = 0 Then
-            SelText = "<A href=" & Chr(34) & "bookme:{{" & Format(LinkNumber, "0000") & "}}" & """" & ">" & LinkText & "</A>"
+            SelText = "<A href=" & Chr(34) & "bookme:{{" & Format(LinkNumber, "0000") & "}}" & """" & ">" & TextAlsHtml(LinkText) & "</A>"
         Else
-            SelText = "<A href=" & Chr(34) & "bookme:{{" & Format(LinkNumber, "0000") & "}}" & "" & """" & ">" & SelObj.Text & "</A>"
+            SelText = "<A href=" & Chr(34) & "bookme:{{" & Format(LinkNumber, "0000") & "}}" & "" & """" & ">" & TextAlsHtml(SelObj.Text) & "</A>"
         End If
         SelObj.pasteHTML(SelText)
         ' Waits until the pasted HTML has been processed before the handler returns.
@@ -510,6 +510,7 @@ Partial Public Class frmMain
 
     Private Sub TreeView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeView1.DragDrop
         Dim targetNode As TreeNode
+        Dim Ziel As TreeNode
 
         On Error Resume Next
         ' Das aktuell ausgewählte Objekt
@@ -519,6 +520,16 @@ Partial Public Class frmMain
         dropNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
         ' Das Zielobjekt
         targetNode = TreeView1.GetNodeAt(TreeView1.PointToClient(New Point(e.X, e.Y)))
+        ' Onto itself, into its own branch or onto an entry that takes no drop, the entry stays
+        ' where it is, as when the drag leaves the tree.
+        Ziel = targetNode
+        Do Until Ziel Is Nothing Or Ziel Is dropNode
+            Ziel = Ziel.Parent
+        Loop
+        If Not Ziel Is Nothing Or (Not targetNode Is Nothing AndAlso (targetNode.SelectedImageIndex < 3 Or targetNode.SelectedImageIndex > 5)) Then
+            TreeView1_DragLeave(sender, e)
+            Exit Sub
+        End If
         ' Das alte Objekt aus seiner bisherigen Position nehmen:
         dropNode.Remove()
         ' Das ausgewählte Objekt wird dem Zielobjekt hinzugefügt:
@@ -532,7 +543,8 @@ Partial Public Class frmMain
                 targetNode.Nodes.Add(dropNode)
             ElseIf targetNode.SelectedImageIndex = 5 Then
                 ' Wenn es sich um ein Kapitel handelt, dann in gleicher Ebene vor das Kapitel setzen
-                targetNode.Parent.Nodes.Insert(targetNode.Index, dropNode)
+                ' An entry at the top level has no parent: the tree's own list takes the new one.
+                Call If(targetNode.Parent Is Nothing, TreeView1.Nodes, targetNode.Parent.Nodes).Insert(targetNode.Index, dropNode)
             End If
         End If
         dropNode.EnsureVisible()

@@ -174,7 +174,8 @@ Partial Public Class frmMain
 
     Private Sub AxDHTMLEdit1_DocumentComplete(sender As Object, e As EventArgs) Handles AxDHTMLEdit1.DocumentComplete
         ' The combo handlers do nothing until this flag is set, so filling or resetting the combos
-        ' before the first document cannot run editor commands.
+        ' before the first document cannot run editor commands; UpdateFontCombos clears it while
+        ' it shows the font at the caret.
         DHTMLEditInitialized = True
     End Sub
 
@@ -204,6 +205,9 @@ Partial Public Class frmMain
         Dim fontName As String
         Dim fontSize As Integer
         Dim i As Short
+        ' The combos only show the font at the caret here: their handlers apply nothing meanwhile.
+        Dim Initialisiert As Boolean = DHTMLEditInitialized
+        DHTMLEditInitialized = False
 
         'Font-Name
         Select Case AxDHTMLEdit1.QueryStatus(DHTMLEDLib.DHTMLEDITCMDID.DECMD_GETFONTNAME)
@@ -218,8 +222,7 @@ Partial Public Class frmMain
                 i = ToolStripComboBox1.FindString(fontName)
                 If i >= 0 Then
                     ' Setting SelectedIndex raises SelectedIndexChanged when the index changes,
-                    ' and that handler applies the shown font to the selection if the set command
-                    ' is available.
+                    ' and that handler does nothing while DHTMLEditInitialized is off.
                     ToolStripComboBox1.SelectedIndex = i
                 Else
                     ToolStripComboBox1.SelectedIndex = 4
@@ -259,6 +262,7 @@ Partial Public Class frmMain
                     ToolStripComboBox2.Enabled = False
                 End If
         End Select
+        DHTMLEditInitialized = Initialisiert
     End Sub
 
     Private Sub LadeDatei(ByVal file_name As String, ByVal trv As TreeView)

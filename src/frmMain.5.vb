@@ -333,11 +333,10 @@ Partial Public Class frmMain
                                                        ByVal e As System.EventArgs) _
                                                        Handles NurTextEinfügenToolStripMenuItem.Click
         ' GetText yields only the plain text format of the clipboard, and an empty string when no
-        ' text is present.
+        ' text is present. DECMD_PASTE takes no text and would paste the clipboard with its
+        ' formatting, so the text goes in at the selection as text.
         TextBox1.Text = My.Computer.Clipboard.GetText
-        AxDHTMLEdit1.ExecCommand(DHTMLEDLib.DHTMLEDITCMDID.DECMD_PASTE, _
-                                 DHTMLEDLib.OLECMDEXECOPT.OLECMDEXECOPT_DONTPROMPTUSER, _
-                                 TextBox1.Text)
+        AxDHTMLEdit1.DOM.selection.createRange().pasteHTML(TextAlsHtml(TextBox1.Text))
         While AxDHTMLEdit1.Busy
             Application.DoEvents()
         End While
@@ -628,6 +627,8 @@ Partial Public Class frmMain
                 TreeView1.SelectedNode.EndEdit(False)
                 Exit Sub
             End If
+            ' As in the menus, there is something to paste only once an entry has been copied.
+            If Len(NodeRText) = 0 Then Exit Sub
             With NewNode
                 .Text = NodeKopie.Text
                 .ImageIndex = NodeKopie.ImageIndex

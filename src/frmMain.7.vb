@@ -228,7 +228,6 @@ Partial Public Class frmMain
                 Else
                     EinfügenToolStripMenuItem1.Enabled = False
                 End If
-                KopierenToolStripMenuItem.Enabled = True
                 KapitelOderDokumentUmbenennenToolStripMenuItem.Enabled = True
                 InternenHyperlinkKopierenToolStripMenuItem.Enabled = True
             Else
@@ -509,7 +508,7 @@ Partial Public Class frmMain
                                     ' a leading "\" a rooted one. Such sources are already local
                                     ' and stay as they are.
                                     If Mid(s3, 2, 1) <> ":" And Strings.Left(s3, 1) <> "\" Then 'Kein Laufwerk
-                                        If LCase(Strings.Left(s3, 5)) <> "http:" Then 'Adresse vervollständigen
+                                        If LCase(Strings.Left(s3, 5)) <> "http:" And LCase(Strings.Left(s3, 6)) <> "https:" Then 'Adresse vervollständigen
                                             ' The base address is asked for once per run and then
                                             ' reused for every further relative address.
                                             If URLAlert Then
@@ -523,7 +522,7 @@ Partial Public Class frmMain
                                                 If WebAdresse.Length = 0 Then Exit Do
                                             End If
                                             s3 = WebAdresse + "/" + s3
-                                            If Not s3.ToLower.StartsWith("http://") Then s3 = "http://" + s3
+                                            If Not s3.ToLower.StartsWith("http://") And Not s3.ToLower.StartsWith("https://") Then s3 = "http://" + s3
                                         End If
                                         s2 = PicDownload(s3)
                                         ' PicDownload reports failure as "!Fehler!" followed by
@@ -538,6 +537,8 @@ Partial Public Class frmMain
                                             ' is appended directly.
                                             s3 = "file://" + s1 + s2
                                             TextBox1.Text = Strings.Left(TextBox1.Text, i4) + s3 + Mid(TextBox1.Text, i3)
+                                            ' The next search starts at the new closing quote.
+                                            i2 = i4 + Len(s3) + 1
                                             LinkCount = LinkCount + 1
                                         End If
                                     End If
@@ -582,6 +583,7 @@ Partial Public Class frmMain
         Dim HTMLtoImage As System.IO.MemoryStream
         Dim downloadClient As WebClient
         Dim WebHTML As String
+        Dim Nummer As Integer
 
         WebHTML = Trim(LinkAddress)
         Try
@@ -591,15 +593,24 @@ Partial Public Class frmMain
                 vbCrLf + vbCrLf + BildPfad, MsgBoxStyle.Information + MsgBoxStyle.ApplicationModal, "Hinweis")
                 MkDir(BildPfad)
             End If
-            STR1 = Split(LinkAddress, "/")
+            ' The name is the part after the last "/" or "\", so the file stays in the picture folder.
+            STR1 = Split(Replace(LinkAddress, "\", "/"), "/")
             If Len(STR1(UBound(STR1))) > 0 Then
                 BildName = STR1(UBound(STR1))
             Else
-                BildName = ""
+                ' An address without a file name counts as a failure, with no message of its own.
+                BildName = "!Fehler!"
                 Return BildName
             End If
+            ' A name that a picture in the folder already has gets a number in front, so none is
+            ' overwritten.
+            Nummer = 0
+            Do While File.Exists(BildPfad & "\" & BildName)
+                Nummer = Nummer + 1
+                BildName = Nummer & "_" & STR1(UBound(STR1))
+            Loop
 
-            If Not WebHTML.ToLower.StartsWith("http://") Then WebHTML = "http://" + WebHTML
+            If Not WebHTML.ToLower.StartsWith("http://") And Not WebHTML.ToLower.StartsWith("https://") Then WebHTML = "http://" + WebHTML
             downloadClient = New WebClient()
             ' The whole response is held in memory and decoded by Image.FromStream. Data that is
             ' not an image ends up in the Catch.
@@ -613,8 +624,10 @@ Partial Public Class frmMain
             Else
                 PictureBox3.Image.Save(Replace(BildPfad + "\" + BildName, "\", "/"), Drawing.Imaging.ImageFormat.Jpeg)
             End If
-            ' Releases the image from the picture box once it is saved.
+            ' Releases the image from the picture box once it is saved, then the stream and the client.
             PictureBox3.Image = Nothing
+            HTMLtoImage.Dispose()
+            downloadClient.Dispose()
         Catch ex As Exception
             ' Callers test for this 8-character prefix and read the message after it.
             BildName = "!Fehler!" + ex.Message

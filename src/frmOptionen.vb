@@ -290,9 +290,10 @@ Friend Class frmOptionen
 				
 				ComboBox1.SetBounds(39, 30, ComboBox1.Width, ComboBox1.Height)
 				ComboBox1.Visible = True
-				' The selection follows the saved Minuten value. A value not in the list leaves
-				' the current selection unchanged.
-				Select Case Val(Minuten)
+				' The selection follows the working copy ZwMinuten, so an interval picked before
+				' another page was shown stays. A value not in the list leaves the current
+				' selection unchanged.
+				Select Case Val(ZwMinuten)
 					Case 0
 						ComboBox1.SelectedIndex = 0
 					Case 5

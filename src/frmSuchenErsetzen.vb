@@ -86,6 +86,8 @@ Friend Class frmSuchenErsetzen
 			SaveIt = True
 			Repltext = Text2.Text
 			range.pasteHTML(Repltext)
+			' The hit is replaced once; the next replacement needs another search.
+			Found = False
 		End If
 	End Sub
 	

@@ -30,6 +30,10 @@ Namespace ADODB
             End If
             IO.File.WriteAllText(FileName, Puffer.ToString(), System.Text.Encoding.GetEncoding(Charset))
         End Sub
+
+        Public Sub Close()
+            Puffer = Nothing
+        End Sub
     End Class
 
 End Namespace

@@ -77,6 +77,15 @@ Public Class BuchTest
 
     <Fact>
     Public Sub Job09_Eintrag_kopieren_und_einfuegen()
+        ' Wie nach dem Start ist noch nichts kopiert: Einfügen fügt nichts ein.
+        For Each Feld In {"NodeKopie", "NodeRText"}
+            GetType(frmMain).GetField(Feld, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Haupt, Nothing)
+        Next
+        Ui(Sub()
+               NeuesBuch()
+               Haupt.ToolStripButtonPaste.PerformClick()
+           End Sub)
+        Assert.Equal("", Baum())
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewDoc.PerformClick()
@@ -149,7 +158,17 @@ Public Class BuchTest
         Ui(Sub() DateiSpeichern(Buch))
         Assert.Contains("Neues Dokument" & vbTab & "K00000K00043", IO.File.ReadAllText(Buch))
         Tun(Sub() Haupt.OeffnenToolStripMenuItem.PerformClick(), Datei(Buch))
-        Assert.Equal("K00011,K00043", Ui(Function() String.Join(",", Haupt.TreeView1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))))
+        Dim Oben = Function() Ui(Function() String.Join(",", Haupt.TreeView1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name)))
+        Assert.Equal("K00011,K00043", Oben())
+        ' Auf ein Dokument der obersten Ebene abgelegt, steht der Eintrag davor; auf sich selbst bleibt er.
+        Ui(Sub()
+               Haupt.TreeView1.ExpandAll()
+               Haupt.Activate()
+           End Sub)
+        Ziehen("K00033", "K00043")
+        Assert.Equal("K00011,K00033,K00043", Oben())
+        Ziehen("K00043", "K00043")
+        Assert.Equal("K00011,K00033,K00043", Oben())
     End Sub
 
     <Fact>

@@ -18,14 +18,20 @@ Public Class DialogTest
         Dim Vorlage = Eigene & "Formatvorlagen/Meine Vorlage.htm"
         IO.File.WriteAllText(Vorlage, "<html><body><h1>Kapitel: [Titel]</h1></body></html>")
         Dim Alt = Kapitelvorlage
+        Dim AltMinuten = Minuten
+        ' Die gewählten Minuten bleiben, wenn der Benutzer die Seite wechselt und zurückkommt.
         Tun(Sub() Haupt.OptionenToolStripMenuItem.PerformClick(),
             Sub(f)
                 Dim o = CType(f, frmOptionen)
+                o.ListBox1.SelectedIndex = 1
+                o.ComboBox1.SelectedIndex = 2
                 o.ListBox1.SelectedIndex = 4
                 o.VorlageButton.PerformClick()
+                o.ListBox1.SelectedIndex = 1
                 o.OKButton.PerformClick()
             End Sub,
             Datei(Vorlage))
+        Assert.Equal("10", Minuten)
         Assert.Equal("Meine Vorlage.htm", Kapitelvorlage)
         Assert.Contains("[Kapitelvorlage]=Meine Vorlage.htm", IO.File.ReadAllText(Cfg))
         Ui(Sub()
@@ -35,6 +41,8 @@ Public Class DialogTest
         Assert.Contains("<h1>Kapitel: [Neues Kapitel]</h1>", RText(2))
         Ui(Sub()
                Kapitelvorlage = Alt
+               Minuten = AltMinuten
+               Haupt.Timer1.Enabled = False
                WriteIni()
            End Sub)
     End Sub

@@ -109,6 +109,17 @@ Public Class EditorTest
                Haupt.ToolStripComboBox2.SelectedIndex = 4
            End Sub)
         Assert.Contains("<b><font size=""5"">Einleitung</font></b>", Seite())
+        ' Eine Schrift, die die Listen nicht kennen, wird nur angezeigt und nicht ersetzt.
+        Ui(Sub()
+               Markiere("&nbsp;")
+               Quelle.SelectedText = "<font face=""Arial"" size=""5"">Vorn</font><font face=""Unbekannt"">Hinten</font>"
+               Markiere("Vorn", 0)
+               Ausloesen(Quelle, "OnKeyUp", New KeyEventArgs(Keys.Right))
+               Markiere("Hinten")
+               Ausloesen(Quelle, "OnKeyUp", New KeyEventArgs(Keys.Right))
+           End Sub)
+        Assert.Contains("<font face=""Unbekannt"">Hinten</font></p>", Seite())
+        Assert.Equal({4, 1}, Ui(Function() {Haupt.ToolStripComboBox1.SelectedIndex, Haupt.ToolStripComboBox2.SelectedIndex}))
     End Sub
 
     <Fact>
@@ -133,6 +144,13 @@ Public Class EditorTest
         ' Text aus einem anderen Programm.
         FremdenTextEinfuegen("Von draussen", "Einleitung</p>")
         Assert.Contains("<p>Von draussenEinleitung</p>", Seite())
+        ' Nur Text einfügen setzt den Text ein, wie er dasteht, ohne Formatierung.
+        Xclip("-i", Text.Encoding.UTF8.GetBytes("<b>fett</b> & mehr"))
+        Ui(Sub()
+               Markiere("Einleitung</p>", 0)
+               Haupt.NurTextEinfügenToolStripMenuItem.PerformClick()
+           End Sub)
+        Assert.Contains("<p>Von draussen&lt;b&gt;fett&lt;/b&gt; &amp; mehrEinleitung</p>", Seite())
     End Sub
 
     ''' <summary>Pastes text that another program copied right before Stelle.</summary>
@@ -328,6 +346,18 @@ Public Class EditorTest
         Assert.Equal("Das Ersetzen ist abgeschlossen.", Meldung(0))
         Assert.Contains("<p>Hunde HundeHunde</p>", Seite())
         Assert.Contains("<p>Hunde HundeHunde</p>", RText(1))
+        ' Ein Treffer wird nur einmal ersetzt, wie oft auch Ersetzen geklickt wird.
+        Tun(Sub() Haupt.SuchenUndErsetzenToolStripMenuItem.PerformClick(),
+            Sub(f)
+                Dim d = CType(f, frmSuchenErsetzen)
+                d.Text1.Text = "Hunde"
+                d.Text2.Text = "Katze"
+                d.SuchenButton.PerformClick()
+                d.ErsetzenButton.PerformClick()
+                d.ErsetzenButton.PerformClick()
+                d.AbbrechenButton.PerformClick()
+            End Sub)
+        Assert.Contains("<p>Katze HundeHunde</p>", RText(1))
     End Sub
 End Class
 
