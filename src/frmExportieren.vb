@@ -14,7 +14,7 @@ Friend Class frmExportieren
 	''' The current wizard step, 1 to 4. It also decides whether PfadundDatei edits the compiler
 	''' path (step 2) or the target file (step 3).
 	''' </summary>
-	Dim Weiter As Short
+	Dim Schritt As Short
 	
 	Dim datastream As String
     ''' <summary>
@@ -58,10 +58,10 @@ Friend Class frmExportieren
     ''' </summary>
     Private Sub PfadundDatei_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PfadundDatei.TextChanged
         If Len(Trim(Me.PfadundDatei.Text)) = 0 Then
-            If Weiter = 2 Then hhcPfad = ""
+            If Schritt = 2 Then hhcPfad = ""
             Me.WeiterButton.Enabled = False
         Else
-            If Weiter = 2 Then hhcPfad = Me.PfadundDatei.Text
+            If Schritt = 2 Then hhcPfad = Me.PfadundDatei.Text
             Me.WeiterButton.Enabled = True
         End If
     End Sub
@@ -90,7 +90,7 @@ Friend Class frmExportieren
 
         End With
 
-        If Weiter = 2 Then
+        If Schritt = 2 Then
             frmMain.OpenFileDialog1.Filter = "Programme (*.exe)|*.exe"
         Else
             Select Case VB.Right(Me.DateiformatListe.SelectedItem, 5)
@@ -121,7 +121,7 @@ Friend Class frmExportieren
         ' With the designer layout this is 344 + 25 + 38 = 407 pixels. The hidden editor below the
         ' buttons is cut off.
         Me.Height = AbbrechenButton.Location.Y + AbbrechenButton.Height + 38
-        Weiter = 1
+        Schritt = 1
 
         DateiformatListe.Top = 48
         DateiformatListe.Height = 140
@@ -164,15 +164,15 @@ Friend Class frmExportieren
         Try
 
 
-            Select Case Weiter
+            Select Case Schritt
                 Case 1
-                    Weiter = 2
+                    Schritt = 2
                     ZeigeFelder()
                 Case 2
-                    Weiter = 3
+                    Schritt = 3
                     ZeigeFelder()
                 Case 3
-                    Weiter = 4
+                    Schritt = 4
                     ZeigeFelder()
                 Case 4
                     If RadioButton1.Checked = True Then
@@ -416,15 +416,15 @@ Friend Class frmExportieren
 
     End Function
     Private Sub ZurückButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ZurückButton.Click
-        Select Case Weiter
+        Select Case Schritt
             Case 2
-                Weiter = 1
+                Schritt = 1
                 ZeigeFelder()
             Case 3
-                Weiter = 2
+                Schritt = 2
                 ZeigeFelder()
             Case 4
-                Weiter = 3
+                Schritt = 3
                 ZeigeFelder()
         End Select
     End Sub
@@ -436,7 +436,7 @@ Friend Class frmExportieren
         Dim EndPos As Short
         Dim EndPfad As String
 
-        Select Case Weiter
+        Select Case Schritt
             Case 1
                 Me.Text = "Exportieren - Schritt 1 von 4"
                 Me.DateiformatListe.Visible = False

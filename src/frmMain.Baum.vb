@@ -247,41 +247,41 @@ Partial Public Class frmMain
 
 
 	Private Sub SucheText(ByVal n As TreeNode)
-		Dim bin As Boolean = False
+		Dim Gefunden As Boolean = False
 		Dim n1 As Integer
-		Dim M1 As Int16
-		Dim M2 As Int16
+		Dim Vergleich As Int16
+		Dim Bild As Int16
 		Dim Text As String
 
 		If AuswahlGS2 Then
-			M1 = 0
+			Vergleich = 0
 		Else
-			M1 = 1
+			Vergleich = 1
 		End If
 		Text = n.Text
-		n1 = InStr(1, Text, Suchtext, M1)
+		n1 = InStr(1, Text, Suchtext, Vergleich)
 		If n1 > 0 Then
 			If AuswahlGS1 Then
-				bin = Checkit(Text, n1, Len(Suchtext))
+				Gefunden = Checkit(Text, n1, Len(Suchtext))
 			Else
-				bin = True
+				Gefunden = True
 			End If
 		Else
 			Text = System.Text.RegularExpressions.Regex.Replace(RText(Val(Mid(n.Name, 2, 4))), "<.*?>", String.Empty, System.Text.RegularExpressions.RegexOptions.Singleline)
 			Text = Replace(Text, "&nbsp;", " ")
-			n1 = InStr(1, Text, Suchtext, M1)
+			n1 = InStr(1, Text, Suchtext, Vergleich)
 			If n1 > 0 Then
 				If AuswahlGS1 Then
-					bin = Checkit(Text, n1, Len(Suchtext))
+					Gefunden = Checkit(Text, n1, Len(Suchtext))
 				Else
-					bin = True
+					Gefunden = True
 				End If
 			End If
 		End If
 
-		If bin Then
-			M2 = Val(Microsoft.VisualBasic.Right(n.Name, 1)) - 1
-			Dim ListItem As New ListViewItem(n.Text, M2)
+		If Gefunden Then
+			Bild = Val(Microsoft.VisualBasic.Right(n.Name, 1)) - 1
+			Dim ListItem As New ListViewItem(n.Text, Bild)
 			ListItem.Name = n.Name
 			ListView1.Items.AddRange(New ListViewItem() {ListItem})
 		End If

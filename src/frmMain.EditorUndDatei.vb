@@ -277,7 +277,7 @@ Partial Public Class frmMain
         Dim laBild As Short
         Dim laBildSel As Short
         Dim laLink As String
-        Dim laMist As String
+        Dim laTitel As String
         Dim LA As Integer
         Dim MA As Integer
         Dim le As Short
@@ -352,7 +352,7 @@ Partial Public Class frmMain
                 ' 6-character node name, and the HTML text up to the next double Chr(11). A record
                 ' without Chr(9) gives Mid a negative length, which ends in the Catch branch.
                 LA = InStr(MA, txt, Chr(9))
-                laMist = Mid(txt, MA, LA - MA)
+                laTitel = Mid(txt, MA, LA - MA)
                 laLink = Mid(txt, LA + 1, 6)
                 laName = Mid(txt, LA + 7, 6)
                 ' The image digit is the last character of the node name; its selected image is
@@ -371,11 +371,11 @@ Partial Public Class frmMain
 
                 ' Only the first empty or "Kapitel" title, compared without case, gets the chapter
                 ' title.
-                RText(le) = Replace(RText(le), "<title></title>", "<title>" & laMist & "</title>",
+                RText(le) = Replace(RText(le), "<title></title>", "<title>" & laTitel & "</title>",
                                     1, 1,
                                     CompareMethod.Text)
 
-                RText(le) = Replace(RText(le), "<title>Kapitel</title>", "<title>" & laMist & "</title>",
+                RText(le) = Replace(RText(le), "<title>Kapitel</title>", "<title>" & laTitel & "</title>",
                                     1, 1,
                                     CompareMethod.Text)
 
@@ -389,7 +389,7 @@ Partial Public Class frmMain
                     If UBound(found_nodes) > -1 Or laLink = "K00000" Then
                         new_node = New TreeNode
                         With new_node
-                            .Text = laMist
+                            .Text = laTitel
                             .ImageIndex = laBild
                             .SelectedImageIndex = laBildSel
                             .Name = laName
@@ -406,13 +406,13 @@ Partial Public Class frmMain
                     hr = False
                     strt_node = New TreeNode
                     With strt_node
-                        .Text = laMist
+                        .Text = laTitel
                         .ImageIndex = laBild
                         .SelectedImageIndex = laBildSel
                         .Name = laName
                     End With
                     TreeView1.Nodes.Add(strt_node)
-                    Label1.Text = laMist
+                    Label1.Text = laTitel
                     Application.DoEvents()
                 End If
             Loop Until MA >= Len(txt)

@@ -12,28 +12,28 @@ Partial Public Class frmMain
 
     'Kontextmenü TextEditor
     Private Sub AxDHTMLEdit1_ShowContextMenu(ByVal sender As Object, ByVal e As AxDHTMLEDLib._DHTMLEditEvents_ShowContextMenuEvent) Handles AxDHTMLEdit1.ShowContextMenu
-        Dim DHTMLEDITCMDF As DHTMLEDLib.DHTMLEDITCMDF
+        Dim Status As DHTMLEDLib.DHTMLEDITCMDF
 
         ' Any failing QueryStatus or DOM access is skipped, so the menu is still shown with
         ' whatever states were set before the failure.
         On Error Resume Next
         If EditorActive Then
             EditierenToolStripMenuItem.Text = "Speichern"
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_CUT)
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_CUT)
             ' Any status at or above DECMDF_ENABLED, such as latched, counts as available.
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 Ausschneiden2ToolStripMenuItem1.Enabled = True
             Else
                 Ausschneiden2ToolStripMenuItem1.Enabled = False
             End If
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_COPY)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_COPY)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 Kopieren2ToolStripMenuItem1.Enabled = True
             Else
                 Kopieren2ToolStripMenuItem1.Enabled = False
             End If
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_PASTE)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_PASTE)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 Einfügen2ToolStripMenuItem1.Enabled = True
 
                 ' Clipboard text is copied into TextBox1, replacing its content. An empty result
@@ -50,8 +50,8 @@ Partial Public Class frmMain
                 Else
                     ' While DECMD_UNLINK is available, the internal-link entry is disabled, so no
                     ' internal link is inserted there.
-                    DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_UNLINK)
-                    If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+                    Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_UNLINK)
+                    If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                         InternenHyperlinkEinfügen2ToolStripMenuItem1.Enabled = False
                     Else
                         InternenHyperlinkEinfügen2ToolStripMenuItem1.Enabled = True
@@ -68,8 +68,8 @@ Partial Public Class frmMain
                 NurTextEinfügen2ToolStripMenuItem1.Enabled = False
                 InternenHyperlinkEinfügen2ToolStripMenuItem1.Enabled = False
             End If
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_SELECTALL)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_SELECTALL)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 AllesMarkieren2ToolStripMenuItem1.Enabled = True
             Else
                 AllesMarkieren2ToolStripMenuItem1.Enabled = False
@@ -80,14 +80,14 @@ Partial Public Class frmMain
             Bild2ToolStripMenuItem1.Visible = True
             HGFToolStripMenuItem1.Visible = True
 
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_FONT)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_FONT)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 Schrift2ToolStripMenuItem1.Enabled = True
             Else
                 Schrift2ToolStripMenuItem1.Enabled = False
             End If
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_UNLINK)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_UNLINK)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
 
                 If AxDHTMLEdit1.DOM.selection.type = "Text" Then
                     'Kein Element selektiert
@@ -125,8 +125,8 @@ Partial Public Class frmMain
             End If
             ' DECMD_INSERTROW serves as the test for a table, as in the menu bar handler, and
             ' decides whether the table entries are shown at all.
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_INSERTROW)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_INSERTROW)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 ToolStripSeparator37.Visible = True
                 ZeileEinfügen2ToolStripMenuItem1.Visible = True
                 SpalteEinfügen2ToolStripMenuItem1.Visible = True
@@ -156,8 +156,8 @@ Partial Public Class frmMain
             ' entries are off.
             EditierenToolStripMenuItem.Text = "Editieren"
             Ausschneiden2ToolStripMenuItem1.Enabled = False
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_COPY)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_COPY)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 Kopieren2ToolStripMenuItem1.Enabled = True
             Else
                 Kopieren2ToolStripMenuItem1.Enabled = False
@@ -165,8 +165,8 @@ Partial Public Class frmMain
             Einfügen2ToolStripMenuItem1.Enabled = False
             NurTextEinfügen2ToolStripMenuItem1.Enabled = False
             InternenHyperlinkEinfügen2ToolStripMenuItem1.Enabled = False
-            DHTMLEDITCMDF = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_SELECTALL)
-            If DHTMLEDITCMDF >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
+            Status = AxDHTMLEdit1.QueryStatus(DHTMLEDITCMDID.DECMD_SELECTALL)
+            If Status >= DHTMLEDLib.DHTMLEDITCMDF.DECMDF_ENABLED Then
                 AllesMarkieren2ToolStripMenuItem1.Enabled = True
             Else
                 AllesMarkieren2ToolStripMenuItem1.Enabled = False
@@ -579,13 +579,13 @@ Partial Public Class frmMain
     Public Function PicDownload(ByVal LinkAddress As String) As String
         Dim BildName As String
         Dim BildPfad As String
-        Dim STR1() As String
-        Dim HTMLtoImage As System.IO.MemoryStream
+        Dim Teile() As String
+        Dim Bilddaten As System.IO.MemoryStream
         Dim downloadClient As WebClient
-        Dim WebHTML As String
+        Dim Adresse As String
         Dim Nummer As Integer
 
-        WebHTML = Trim(LinkAddress)
+        Adresse = Trim(LinkAddress)
         Try
             BildPfad = Strings.Left(PfadBilder, Len(PfadBilder) - 1)
             If Dir(BildPfad, FileAttribute.Directory) = "" Then
@@ -594,9 +594,9 @@ Partial Public Class frmMain
                 MkDir(BildPfad)
             End If
             ' The name is the part after the last "/" or "\", so the file stays in the picture folder.
-            STR1 = Split(Replace(LinkAddress, "\", "/"), "/")
-            If Len(STR1(UBound(STR1))) > 0 Then
-                BildName = STR1(UBound(STR1))
+            Teile = Split(Replace(LinkAddress, "\", "/"), "/")
+            If Len(Teile(UBound(Teile))) > 0 Then
+                BildName = Teile(UBound(Teile))
             Else
                 ' An address without a file name counts as a failure, with no message of its own.
                 BildName = "!Fehler!"
@@ -607,15 +607,15 @@ Partial Public Class frmMain
             Nummer = 0
             Do While File.Exists(BildPfad & "\" & BildName)
                 Nummer = Nummer + 1
-                BildName = Nummer & "_" & STR1(UBound(STR1))
+                BildName = Nummer & "_" & Teile(UBound(Teile))
             Loop
 
-            If Not WebHTML.ToLower.StartsWith("http://") And Not WebHTML.ToLower.StartsWith("https://") Then WebHTML = "http://" + WebHTML
+            If Not Adresse.ToLower.StartsWith("http://") And Not Adresse.ToLower.StartsWith("https://") Then Adresse = "http://" + Adresse
             downloadClient = New WebClient()
             ' The whole response is held in memory and decoded by Image.FromStream. Data that is
             ' not an image ends up in the Catch.
-            HTMLtoImage = New System.IO.MemoryStream(downloadClient.DownloadData(WebHTML))
-            PictureBox3.Image = Image.FromStream(HTMLtoImage)
+            Bilddaten = New System.IO.MemoryStream(downloadClient.DownloadData(Adresse))
+            PictureBox3.Image = Image.FromStream(Bilddaten)
             'Bild in Verzeichnis speichern
             If Strings.Right(BildName, 4) = ".png" Then
                 PictureBox3.Image.Save(Replace(BildPfad + "\" + BildName, "\", "/"), Drawing.Imaging.ImageFormat.Png)
@@ -626,7 +626,7 @@ Partial Public Class frmMain
             End If
             ' Releases the image from the picture box once it is saved, then the stream and the client.
             PictureBox3.Image = Nothing
-            HTMLtoImage.Dispose()
+            Bilddaten.Dispose()
             downloadClient.Dispose()
         Catch ex As Exception
             ' Callers test for this 8-character prefix and read the message after it.

@@ -4,7 +4,7 @@ Partial Public Class frmMain
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
 
 #Region "Programmstart"
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Unsaved work has two sources: IsDirty covers the page open in the editor, and SaveIt
         ' covers tree and page changes made elsewhere. Either one triggers the prompt.
         If AxDHTMLEdit1.IsDirty Or SaveIt Then
@@ -21,7 +21,7 @@ Partial Public Class frmMain
         WriteIni()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim X As Double
         Dim SW As String
         Dim ErrCode As Integer

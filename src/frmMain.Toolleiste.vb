@@ -109,7 +109,7 @@ Partial Public Class frmMain
         ToolbarUpdate()
     End Sub
 
-    Private Sub Form1_MenuComplete(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MenuComplete
+    Private Sub frmMain_MenuComplete(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MenuComplete
         ToolStripStatusLabel1.Text = "Drücken Sie F1 um Hilfe zu erhalten"
     End Sub
 
@@ -692,7 +692,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub ToolStripSplitButtonFontColor_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButtonFontColor.MouseEnter
+    Private Sub ToolStripButtonFontColor_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButtonFontColor.MouseEnter
         ToolStripStatusLabel1.Text = "Textfarbe auswählen"
     End Sub
 

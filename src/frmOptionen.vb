@@ -505,7 +505,7 @@ Friend Class frmOptionen
 		Me.Dispose()
 	End Sub
 	
-    Private Sub Text1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox1.TextChanged
+    Private Sub TextBox1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox1.TextChanged
         ' TextBox1 is shared. On page 1 it holds the author, and on the Pfade page it holds the
         ' files folder.
         If ListBox1.SelectedIndex = 1 Then
@@ -519,29 +519,29 @@ Friend Class frmOptionen
         End If
 	End Sub
 	
-    Private Sub Text1_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
+    Private Sub TextBox1_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 		' The form sets no CancelButton, so Escape is handled per text box and acts like
 		' Abbrechen.
 		If KeyCode = System.Windows.Forms.Keys.Escape Then AbbrechenButton_Click(eventSender, New System.EventArgs())
 	End Sub
 	
-    Private Sub Text2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox2.TextChanged
+    Private Sub TextBox2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox2.TextChanged
         ZwPfadBilder = TextBox2.Text
 		If Len(ZwPfadBilder) = 0 Then ZwPfadBilder = PfadBilder
 	End Sub
 	
-    Private Sub Text2_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
+    Private Sub TextBox2_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 		If KeyCode = System.Windows.Forms.Keys.Escape Then AbbrechenButton_Click(eventSender, New System.EventArgs())
 	End Sub
 	
-    Private Sub Text3_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox3.TextChanged
+    Private Sub TextBox3_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox3.TextChanged
         ZwPfadVorlagen = TextBox3.Text
 		If Len(ZwPfadVorlagen) = 0 Then ZwPfadVorlagen = PfadVorlagen
 	End Sub
 	
-    Private Sub Text3_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
+    Private Sub TextBox3_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
 		If KeyCode = System.Windows.Forms.Keys.Escape Then AbbrechenButton_Click(eventSender, New System.EventArgs())
 	End Sub

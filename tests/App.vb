@@ -27,7 +27,7 @@ Public Module App
         SaveSetting(Name, "Options", "Show Tips at Startup", "0")
         Dim Bereit As New ManualResetEvent(False)
         UiThread = New Thread(Sub()
-                                  ' Der erste Leerlauf der Nachrichtenschleife kommt nach Form1_Load.
+                                  ' Der erste Leerlauf der Nachrichtenschleife kommt nach frmMain_Load.
                                   AddHandler Application.Idle, Sub() Bereit.Set()
                                   WindowsApplication1.My.MyProject.Application.Run(New String() {})
                               End Sub)
