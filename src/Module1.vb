@@ -93,7 +93,7 @@ Module Module1
             Else                                                        ' Leeres Blatt
                 ' Digits 2 to 5 of the name select the RText entry, e.g. "K00011" gives "0001", so
                 ' RText(1).
-                Inhalt = Inhalt & blatt.Text & Chr(9) & "K00000" & blatt.Name & RText(Val(Mid$(blatt.Name, 2, 4))) & eol
+                Inhalt = Inhalt & blatt.Text & vbTab & "K00000" & blatt.Name & RText(Val(Mid$(blatt.Name, 2, 4))) & eol
             End If
 
             ' An optional last record "!=!" plus the selected node name; it is left out when
@@ -129,9 +129,9 @@ Module Module1
         Dim Child As TreeNode
         ' A top-level node has no Parent, so K00000 is written as its parent name.
         If n.Parent Is Nothing Then                 ' trotz der Logik Root
-            daten = daten + n.Text + Chr(9) + "K00000" + n.Name + RText(Val(Mid$(n.Name, 2, 4))) + eos
+            daten = daten + n.Text + vbTab + "K00000" + n.Name + RText(Val(Mid$(n.Name, 2, 4))) + eos
         Else
-            daten = daten + n.Text + Chr(9) + n.Parent.Name + n.Name + RText(Val(Mid$(n.Name, 2, 4))) + eos
+            daten = daten + n.Text + vbTab + n.Parent.Name + n.Name + RText(Val(Mid$(n.Name, 2, 4))) + eos
         End If
         For Each Child In n.Nodes
             AllChildren(Child, daten, eos)

@@ -184,10 +184,10 @@ Friend Class frmExportieren
                                 ' selected record. Each record ends with eos.
                                 datastream = _
                                    "BookME20" & Format(frmMain.SplitContainer1.SplitterDistance, "00000") & _
-                                    frmMain.TreeView1.Nodes.Item(0).Text & "" & Chr(9) & "K00000K00011" & _
+                                    frmMain.TreeView1.Nodes.Item(0).Text & vbTab & "K00000K00011" & _
                                    RText(VB.Val(VB.Mid(frmMain.TreeView1.Nodes.Item(0).Name, 2, 4))) & eos
 
-                                datastream = datastream & frmMain.TreeView1.SelectedNode.Text & "" & Chr(9) & "K00011K0002" & _
+                                datastream = datastream & frmMain.TreeView1.SelectedNode.Text & vbTab & "K00011K0002" & _
                                     VB.Right(frmMain.TreeView1.SelectedNode.Name, 1) & RText(RTextPtr) & eos
 
                                 DatastreamSpeichern(PfadundDatei.Text)
@@ -1096,12 +1096,12 @@ Friend Class frmExportieren
                 Kapitel = frmMain.TreeView1.Nodes.Item(0)
                 z = VB.Val(VB.Mid(Kapitel.Name, 2, 4))
 
-                datastream = datastream & Kapitel.Text & "" & Chr(9) & "K00000K00011" & RText(z) & eos
+                datastream = datastream & Kapitel.Text & vbTab & "K00000K00011" & RText(z) & eos
 
                 Kapitel = frmMain.TreeView1.SelectedNode
                 z = VB.Val(VB.Mid(Kapitel.Name, 2, 4))
 
-                datastream = datastream & Kapitel.Text & "" & Chr(9) & "K00011" & Kapitel.Name & _
+                datastream = datastream & Kapitel.Text & vbTab & "K00011" & Kapitel.Name & _
                       RText(z) & eos
 
                 If Kapitel.GetNodeCount(False) > 0 Then
@@ -1338,7 +1338,7 @@ Friend Class frmExportieren
         If n.GetNodeCount(False) <> 0 Then
             _enum = n.FirstNode
             Do
-                aNodes = aNodes & _enum.Text & Chr(9) & n.Name & _
+                aNodes = aNodes & _enum.Text & vbTab & n.Name & _
                     _enum.Name & RText(VB.Val(VB.Mid(_enum.Name, 2, 4))) & eos
 
                 EnumChildrenBme(_enum, aNodes)

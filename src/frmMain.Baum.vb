@@ -155,7 +155,7 @@ Partial Public Class frmMain
 					Next
 					Cursor.Current = Cursors.Default
 					If nn = "" Then
-						MsgBox("Der interne Hyperlink enthält keine gültige Adresse." & Chr(13) & Chr(13) & "Eventuell wurde das betreffende Kapitel oder Dokument gelöscht.")
+						MsgBox("Der interne Hyperlink enthält keine gültige Adresse." & vbCr & vbCr & "Eventuell wurde das betreffende Kapitel oder Dokument gelöscht.")
 						Exit Sub
 					End If
 					Dim FoundNodes() As TreeNode
@@ -249,14 +249,14 @@ Partial Public Class frmMain
 	Private Sub SucheText(ByVal n As TreeNode)
 		Dim Gefunden As Boolean = False
 		Dim n1 As Integer
-		Dim Vergleich As Int16
+		Dim Vergleich As CompareMethod
 		Dim Bild As Int16
 		Dim Text As String
 
 		If AuswahlGS2 Then
-			Vergleich = 0
+			Vergleich = CompareMethod.Binary
 		Else
-			Vergleich = 1
+			Vergleich = CompareMethod.Text
 		End If
 		Text = n.Text
 		n1 = InStr(1, Text, Suchtext, Vergleich)
@@ -303,11 +303,11 @@ Partial Public Class frmMain
 			If Microsoft.VisualBasic.Right(TreeView1.SelectedNode.Name, 1) = "2" Then
 				AnzahlNodes = TreeView1.SelectedNode.GetNodeCount(True)
 				If AnzahlNodes > 0 Then
-					Antwort = MsgBox("Das Kapitel und alle darin enthaltenen Dokumente werden gelöscht." & Chr(13) & Chr(13) & "Wollen Sie fortfahren?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
+					Antwort = MsgBox("Das Kapitel und alle darin enthaltenen Dokumente werden gelöscht." & vbCr & vbCr & "Wollen Sie fortfahren?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
 				Else
 					Antwort = MsgBox("Wollen Sie das Kapitel wirklich löschen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
 				End If
-				If Antwort = 7 Then Exit Sub
+				If Antwort = MsgBoxResult.No Then Exit Sub
 				If AnzahlNodes = 0 Then
 					NeuNr = Val(Mid(TreeView1.SelectedNode.Name, 2, 4))
 					RText(NeuNr) = StrDup(2, Chr(11))
@@ -319,7 +319,7 @@ Partial Public Class frmMain
 
 			Else
 				Antwort = MsgBox("Wollen Sie das Dokument wirklich löschen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
-				If Antwort = 7 Then Exit Sub
+				If Antwort = MsgBoxResult.No Then Exit Sub
 				NeuNr = Val(Mid(TreeView1.SelectedNode.Name, 2, 4))
 				RText(NeuNr) = StrDup(2, Chr(11))
 				TreeView1.SelectedNode.Remove()

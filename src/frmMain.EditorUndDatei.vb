@@ -142,9 +142,9 @@ Partial Public Class frmMain
                         ToolStrip3.Items(name).Enabled = False
                 End Select
 
-                ' Status 7 is the latched state and shows the button as pressed.
+                ' The latched state shows the button as pressed.
                 Select Case AxDHTMLEdit1.QueryStatus(id)
-                    Case 7
+                    Case DHTMLEDLib.DHTMLEDITCMDF.DECMDF_LATCHED
                         CType(ToolStrip3.Items(name), ToolStripButton).Checked = True
                     Case Else
                         CType(ToolStrip3.Items(name), ToolStripButton).Checked = False
@@ -348,10 +348,10 @@ Partial Public Class frmMain
                     ShowThisOne = Mid(txt, MA + 3, 6)
                     Exit Do
                 End If
-                ' A record is the chapter title up to Chr(9), then a 6-character parent name, a
+                ' A record is the chapter title up to the tab, then a 6-character parent name, a
                 ' 6-character node name, and the HTML text up to the next double Chr(11). A record
-                ' without Chr(9) gives Mid a negative length, which ends in the Catch branch.
-                LA = InStr(MA, txt, Chr(9))
+                ' without a tab gives Mid a negative length, which ends in the Catch branch.
+                LA = InStr(MA, txt, vbTab)
                 laTitel = Mid(txt, MA, LA - MA)
                 laLink = Mid(txt, LA + 1, 6)
                 laName = Mid(txt, LA + 7, 6)
@@ -545,10 +545,9 @@ Partial Public Class frmMain
     Private Sub AxDHTMLEdit1_onkeydown(sender As Object, e As EventArgs) Handles AxDHTMLEdit1.onkeydown
         On Error Resume Next
 
-        ' Key codes: 112 is F1, 116 is F5, 83 with Ctrl is S, 46 is Delete.
-        If AxDHTMLEdit1.DOM.parentWindow.event.keyCode = 112 Then '[F1]
+        If AxDHTMLEdit1.DOM.parentWindow.event.keyCode = Keys.F1 Then
             ToolStripButtonHelp_Click(sender, New System.EventArgs())
-        ElseIf AxDHTMLEdit1.DOM.parentWindow.event.keyCode = 116 Then '[F5]
+        ElseIf AxDHTMLEdit1.DOM.parentWindow.event.keyCode = Keys.F5 Then
             If EditorActive Then
                 RTextUpdate()
                 TreeView1.SelectedNode.EnsureVisible()
@@ -558,12 +557,12 @@ Partial Public Class frmMain
         Else
             If EditorActive Then
                 If AxDHTMLEdit1.DOM.parentWindow.event.ctrlKey Then
-                    If AxDHTMLEdit1.DOM.parentWindow.event.keyCode = 83 Then       '[Strg+S]
+                    If AxDHTMLEdit1.DOM.parentWindow.event.keyCode = Keys.S Then
                         RTextUpdate()
                         TreeView1.SelectedNode.EnsureVisible()
                     End If
                 Else
-                    If AxDHTMLEdit1.DOM.parentWindow.event.keyCode = 46 Then       '[Entf]
+                    If AxDHTMLEdit1.DOM.parentWindow.event.keyCode = Keys.Delete Then
                         Dim tr As Object
                         Dim dr As String
                         Dim pos0 As Short

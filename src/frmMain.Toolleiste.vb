@@ -330,11 +330,8 @@ Partial Public Class frmMain
         End If
         Try
             If SaveIt Then
-                ' MsgBoxStyle.OkCancel (1) plus MsgBoxStyle.AbortRetryIgnore (2) adds up to 3, the
-                ' YesNoCancel style. The box therefore offers Yes, No and Cancel, which is what
-                ' the vbYes and vbCancel checks below expect. No carries on and opens the new file
-                ' without saving.
-                result = MsgBox("Die Datei wurde geändert." & vbCr & vbCr & "Aktuelle Änderungen speichern?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore)
+                ' No carries on and opens the new file without saving.
+                result = MsgBox("Die Datei wurde geändert." & vbCr & vbCr & "Aktuelle Änderungen speichern?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel)
                 If result = vbYes Then
                     ToolStripButtonSave_Click(sender, New System.EventArgs())
                 ElseIf result = vbCancel Then

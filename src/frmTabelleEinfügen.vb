@@ -13,7 +13,7 @@ Friend Class frmTabelleEinfügen
 	End Sub
 	
 	Private Sub BreiteCheck_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BreiteCheck.CheckStateChanged
-		If BreiteCheck.CheckState = 0 Then
+		If BreiteCheck.CheckState = CheckState.Unchecked Then
 			Breite.Enabled = False
 			RadioButton1.Enabled = False
 			RadioButton2.Enabled = False
@@ -51,7 +51,7 @@ Friend Class frmTabelleEinfügen
 			TabelleOb = CreateObject("DEInsertTableParam.DEInsertTableParam", "")
 			TabelleOb.NumRows = CInt(Val(Zeilen.Text))
 			TabelleOb.NumCols = CInt(Val(Spalten.Text))
-			If BreiteCheck.CheckState = 1 Then
+			If BreiteCheck.CheckState = CheckState.Checked Then
 				TabelleAttr = TabelleAttr & " width=" & Trim(Breite.Text)
 				If RadioButton2.Checked Then
 					TabelleAttr = TabelleAttr & "%"

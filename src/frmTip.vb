@@ -58,7 +58,7 @@ Friend Class frmTip
 		Randomize()
 
 		If Not LoadTips(My.Application.Info.DirectoryPath & "\" & TIP_FILE) Then
-			lblTipText.Text = "Die Datei BookME.tip wurde nicht gefunden! " & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Textdatei mit dem Namen BookME.tip unter Verwendung von NotePad erstellen. Dann im selben Verzeichnis wie die Anwendung ablegen."
+			lblTipText.Text = "Die Datei BookME.tip wurde nicht gefunden! " & vbCrLf & vbCrLf & "Textdatei mit dem Namen BookME.tip unter Verwendung von NotePad erstellen. Dann im selben Verzeichnis wie die Anwendung ablegen."
 		End If
 	End Sub
 
