@@ -159,7 +159,6 @@ Module Module1
 
         ' The Short counter limits input to 32767 characters.
         For il = 1 To Len(Tx)
-            i16 = ""
             aa = Asc(Mid$(Tx, il, 1))
             i16 = LTrim(Hex$(aa))
 
@@ -175,7 +174,6 @@ Module Module1
     '
     Public Function HexToText(ByVal Tx As String) As String
         Dim zs As String
-        Dim aus As String
         Dim i16 As Short
         Dim sth As String = ""
 
@@ -187,9 +185,8 @@ Module Module1
             sth = sth + zs
             i16 = i16 + 2
         Loop Until i16 > Len(Tx)
-        aus = sth
 
-        HexToText = aus
+        HexToText = sth
 
     End Function
 

@@ -156,7 +156,6 @@ Friend Class frmExportieren
         Dim htmlFile As String
         Dim chmFile As String
         Dim z, posBackslash As Short
-        Dim hProg As Integer
         Dim Pfad As String
         Dim Inhalt As Object
         Dim Pos As Short
@@ -287,7 +286,7 @@ Friend Class frmExportieren
                                 ' Shell blocks for up to 30000 ms (30 seconds) while the compiler
                                 ' runs. After that, the compiled file is copied to the target, and
                                 ' the whole working folder is deleted, pages and images included.
-                                hProg = Shell("""" & hhcPfad & """ """ & htmlPfad & htmlFile & """", AppWinStyle.Hide, True, 30000)
+                                Shell("""" & hhcPfad & """ """ & htmlPfad & htmlFile & """", AppWinStyle.Hide, True, 30000)
                                 File.Copy(htmlPfad & chmFile, PfadundDatei.Text, True)
                                 Directory.Delete(htmlPfad, True)
                                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -791,7 +790,6 @@ Friend Class frmExportieren
         Dim Index As String
         Dim hProg As Integer
         Dim Pos As Short
-        Dim ProzessID As Integer
         Dim z As Integer
 
         Dim htmlPfad As String
@@ -892,7 +890,7 @@ Friend Class frmExportieren
             ' Shell blocks for up to 30000 ms (30 seconds) while the compiler runs. After that,
             ' the compiled file is copied to the target, and the working folder with all pages and
             ' images is deleted.
-            ProzessID = Shell("""" & hhcPfad & """ """ & htmlPfad & Index & """", AppWinStyle.Hide, True, 30000)
+            Shell("""" & hhcPfad & """ """ & htmlPfad & Index & """", AppWinStyle.Hide, True, 30000)
 
             File.Copy(htmlPfad & chmFile, PfadundDatei.Text, True)
             Directory.Delete(htmlPfad, True)

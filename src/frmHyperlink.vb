@@ -1,7 +1,7 @@
 Friend Class frmHyperlink
     Inherits System.Windows.Forms.Form
     Dim DateiTyp As String
-    Private Sub AbbrechenButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AbbrechenButton.Click, AbbrechenButton.Click
+    Private Sub AbbrechenButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AbbrechenButton.Click
         Me.Close()
     End Sub
 
@@ -56,7 +56,6 @@ Friend Class frmHyperlink
     End Sub
     Private Sub Dateiname_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Dateiname.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
         If KeyCode = System.Windows.Forms.Keys.Escape Then
             AbbrechenButton_Click(AbbrechenButton, New System.EventArgs())
         ElseIf KeyCode = System.Windows.Forms.Keys.Return Then

@@ -290,7 +290,7 @@ Partial Public Class frmMain
         Try
             x = FreeFile()
             FileOpen(x, file_name, OpenMode.Input)
-            txt = InputString(x, CInt(LOF(x)))
+            txt = InputString(x, LOF(x))
             FileClose(x)
             ShowThisOne = ""
 

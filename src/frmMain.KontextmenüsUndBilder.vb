@@ -458,7 +458,6 @@ Partial Public Class frmMain
     End Sub
     'Datei
     Private Sub PicLinkCheck()
-        Dim s1 As String
         Dim s2 As String
         Dim URLAlert As Boolean
         Dim FehlerCount As Short
@@ -479,7 +478,6 @@ Partial Public Class frmMain
             ' and put back after the scan.
             TextB4 = TextBox1.Text
             TextBox1.Text = AxDHTMLEdit1.DocumentHTML
-            s1 = PfadBilder
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             i2 = 1
             Do
@@ -533,9 +531,9 @@ Partial Public Class frmMain
                                             FehlerCount = FehlerCount + 1
                                             FehlerCh = Mid(s2, 9)
                                         Else
-                                            ' s1 still ends with the separator, so the stored name
+                                            ' PfadBilder ends with the separator, so the stored name
                                             ' is appended directly.
-                                            s3 = "file://" + s1 + s2
+                                            s3 = "file://" + PfadBilder + s2
                                             TextBox1.Text = Strings.Left(TextBox1.Text, i4) + s3 + Mid(TextBox1.Text, i3)
                                             ' The next search starts at the new closing quote.
                                             i2 = i4 + Len(s3) + 1
@@ -657,7 +655,7 @@ Partial Public Class frmMain
     Private Sub HGFToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles HGFToolStripMenuItem1.Click
         On Error Resume Next
         ColorDialog1.AllowFullOpen = False
-        ColorDialog1.Color = ColorTranslator.FromHtml(CStr(0))
+        ColorDialog1.Color = ColorTranslator.FromHtml("0")
         If ColorDialog1.ShowDialog() = DialogResult.OK Then
             AxDHTMLEdit1.ExecCommand(DHTMLEDLib.DHTMLEDITCMDID.DECMD_SETBACKCOLOR, DHTMLEDLib.OLECMDEXECOPT.OLECMDEXECOPT_DONTPROMPTUSER, ColorTranslator.ToHtml(ColorDialog1.Color))
         End If

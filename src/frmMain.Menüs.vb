@@ -154,7 +154,6 @@ Partial Public Class frmMain
                                                    Handles ImportierenToolStripMenuItem.Click
         On Error Resume Next
         Dim r As Short
-        Dim Fehler As Integer
         Dim Zahl, Sig As String
         ' Confirmation is asked only when the editor holds something other than the empty page.
         If Not AxDHTMLEdit1.DocumentHTML = LeereSeite Then
@@ -205,7 +204,6 @@ Partial Public Class frmMain
             PicLinkCheck()
 
         Else
-            Fehler = Err.Number 'Rückgabewert nach LoadDocument übertragen.
             AxDHTMLEdit1.DocumentHTML = LeereSeite
             While AxDHTMLEdit1.Busy
                 Application.DoEvents()

@@ -138,7 +138,7 @@ Partial Public Class frmMain
             Dokumentenvorlage = GetSetting(My.Application.Info.AssemblyName, "Options", "Dokumentenvorlage", "Dokumentenvorlage 3.htm")
             Wert = Split(Dokumentenvorlage, "\")
             Dokumentenvorlage = Wert(UBound(Wert))
-            Autor = GetSetting(My.Application.Info.AssemblyName, "Options", "Autor", System.Environment.UserName.ToString)
+            Autor = GetSetting(My.Application.Info.AssemblyName, "Options", "Autor", System.Environment.UserName)
             Minuten = GetSetting(My.Application.Info.AssemblyName, "Options", "Minuten", "0")
             Standardschrift = GetSetting(My.Application.Info.AssemblyName, "Options", "Schrift", "24")
             PgmUpdate = GetSetting(My.Application.Info.AssemblyName, "Options", "PgmUpdate", 1)
@@ -368,7 +368,7 @@ Partial Public Class frmMain
             Loop
             AxDHTMLEdit1.Refresh()
         End If
-        Label1.Text = e.Node.FullPath.ToString
+        Label1.Text = e.Node.FullPath
     End Sub
 
 #End Region

@@ -683,7 +683,7 @@ Partial Public Class frmMain
         ' AllowFullOpen False limits the dialog to the basic palette, without custom colour
         ' definition.
         ColorDialog1.AllowFullOpen = False
-        ColorDialog1.Color = ColorTranslator.FromHtml(CStr(0))
+        ColorDialog1.Color = ColorTranslator.FromHtml("0")
         If ColorDialog1.ShowDialog() = DialogResult.OK Then
             AxDHTMLEdit1.ExecCommand(DHTMLEDLib.DHTMLEDITCMDID.DECMD_SETFORECOLOR, DHTMLEDLib.OLECMDEXECOPT.OLECMDEXECOPT_DONTPROMPTUSER, ColorTranslator.ToHtml(ColorDialog1.Color))
         End If

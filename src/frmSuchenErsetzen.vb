@@ -46,9 +46,9 @@ Friend Class frmSuchenErsetzen
 				' Erfolg picks the closing message: it is set only once at least one replacement
 				' was made.
 				If Erfolg Then
-					Dim tmp As Object = MsgBox("Das Ersetzen ist abgeschlossen.", MsgBoxStyle.Information)
+					MsgBox("Das Ersetzen ist abgeschlossen.", MsgBoxStyle.Information)
 				Else
-					Dim tmp As Object = MsgBox("Der Suchvorgang ist abgeschlossen.", MsgBoxStyle.Information)
+					MsgBox("Der Suchvorgang ist abgeschlossen.", MsgBoxStyle.Information)
 				End If
 				Exit Sub
 			End If
@@ -109,10 +109,9 @@ Friend Class frmSuchenErsetzen
 		If Len(Text1.Text) = 0 Then Exit Sub
 		
 		Suchtext = Text1.Text
-		Dim Zurueck As Boolean
 		' After a match the range is moved past it, so the same match is not found again.
 		If SuchPos > 0 Then
-			Dim x As Short = range.Move("character", Len(Suchtext))
+			range.Move("character", Len(Suchtext))
 		End If
 		' TextRange.FindText(...)
 		If AuswahlSE1 And AuswahlSE2 Then
@@ -131,10 +130,10 @@ Friend Class frmSuchenErsetzen
 			Sleep(15)
 			SuchPos = 1
 		Else
-			Dim tmp As Object = MsgBox("Der Suchvorgang ist abgeschlossen.", MsgBoxStyle.Information)
+			MsgBox("Der Suchvorgang ist abgeschlossen.", MsgBoxStyle.Information)
 			' With no further match, the range goes back to the whole-body bookmark taken on load,
 			' so the next search starts at the top.
-			Zurueck = range.moveToBookmark(Bookmark)
+			range.moveToBookmark(Bookmark)
 			SuchPos = 0
 			Exit Sub
 		End If

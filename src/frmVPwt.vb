@@ -40,7 +40,7 @@ Friend Class frmVPwt
         End If
 
         ' With no saved setting, the default of 1 shows the password in plain text.
-        ShowPassword = CInt(GetSetting(My.Application.Info.AssemblyName, "Options", "ShowPasswort", CStr(1)))
+        ShowPassword = CInt(GetSetting(My.Application.Info.AssemblyName, "Options", "ShowPasswort", "1"))
         If ShowPassword = 1 Then
             Check1.Checked = True
             txtPassword.PasswordChar = Chr(0)
@@ -74,7 +74,6 @@ Friend Class frmVPwt
 
     Private Sub txtPassword_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtPassword.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
 
         If KeyCode = System.Windows.Forms.Keys.Escape Then
             AbbrechenButton_Click(eventSender, New System.EventArgs())

@@ -1,7 +1,7 @@
 Friend Class frmWebAdresse
 
     Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
-        Select Case CShort(e.KeyCode)
+        Select Case e.KeyCode
             Case Keys.Escape
                 Call AbbrechenButton_Click(AbbrechenButton, New System.EventArgs())
             ' This closes through OKButton_Click without the button's DialogResult, so WebAdresse,
