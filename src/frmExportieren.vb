@@ -566,18 +566,18 @@ Friend Class frmExportieren
     ''' </summary>
     Private Sub DatastreamSpeichern(ByVal file_name As String)
 
-        Dim mydata As Integer
+        Dim DateiNummer As Integer
 
         Try
-            mydata = FreeFile()
+            DateiNummer = FreeFile()
 
-            FileOpen(mydata, file_name, OpenMode.Output)
-            Print(mydata, datastream)
-            FileClose(mydata)
+            FileOpen(DateiNummer, file_name, OpenMode.Output)
+            Print(DateiNummer, datastream)
+            FileClose(DateiNummer)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch ex As Exception
-            FileClose(mydata)
+            FileClose(DateiNummer)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             MsgBox("Beim Exportieren von '" & file_name & "' ist ein Fehler aufgetreten!" & vbCr & vbCr & "Fehler: " & Err.Description, MsgBoxStyle.Critical, "Hinweis")
         End Try
@@ -734,7 +734,7 @@ Friend Class frmExportieren
 
         Dim Pos As Short
         Dim index As String = "bme????.htm"
-        Dim hProg As Integer
+        Dim DateiNummer As Integer
         Dim _enum As System.Windows.Forms.TreeNode
         Dim Inhalt As String
 
@@ -760,10 +760,10 @@ Friend Class frmExportieren
                     Inhalt = InternalLink(Inhalt)
                     Inhalt = VB.Replace(Inhalt, "\", "/")
 
-                    hProg = FreeFile()
-                    FileOpen(hProg, Pfad & index, OpenMode.Output)
-                    Print(hProg, International(Inhalt))
-                    FileClose(hProg)
+                    DateiNummer = FreeFile()
+                    FileOpen(DateiNummer, Pfad & index, OpenMode.Output)
+                    Print(DateiNummer, International(Inhalt))
+                    FileClose(DateiNummer)
 
                     EnumChildrenHtml(_enum, daten, lLevel, Verzeichnis, Pfad)
 
@@ -778,7 +778,7 @@ Friend Class frmExportieren
             lLevel = lLevel - 1
 
         Catch ex As Exception
-            FileClose(hProg)
+            FileClose(DateiNummer)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             MsgBox("Beim Exportieren von '" & index & "' ist ein Fehler aufgetreten!" & vbCr & vbCr & "Fehler: " & Err.Description, MsgBoxStyle.Critical, "Hinweis")
         End Try
@@ -788,7 +788,7 @@ Friend Class frmExportieren
     Private Sub ChmSpeichern()
 
         Dim Index As String
-        Dim hProg As Integer
+        Dim DateiNummer As Integer
         Dim Pos As Short
         Dim z As Integer
 
@@ -848,10 +848,10 @@ Friend Class frmExportieren
             Inhalt = InternalLinkChm(Inhalt)
             Inhalt = VB.Replace(Inhalt, "\", "/")
 
-            hProg = FreeFile()
-            FileOpen(hProg, htmlPfad & Index, OpenMode.Output)
-            Print(hProg, International(Inhalt))
-            FileClose(hProg)
+            DateiNummer = FreeFile()
+            FileOpen(DateiNummer, htmlPfad & Index, OpenMode.Output)
+            Print(DateiNummer, International(Inhalt))
+            FileClose(DateiNummer)
 
             Pos = InStrRev(PfadundDatei.Text, "\")
             chmFile = VB.Right(PfadundDatei.Text, Len(PfadundDatei.Text) - Pos)
@@ -897,7 +897,7 @@ Friend Class frmExportieren
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch ex As Exception
-            FileClose(hProg)
+            FileClose(DateiNummer)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             MsgBox("Beim Exportieren von '" & PfadundDatei.Text & "' ist ein Fehler aufgetreten! " & vbCr & vbCr & "Fehler: " & Err.Description, MsgBoxStyle.Critical, "Hinweis")
         End Try
@@ -913,7 +913,7 @@ Friend Class frmExportieren
         Dim Pos As Integer
         Dim Pfad As String
         Dim Kapitel As System.Windows.Forms.TreeNode
-        Dim hProg As Integer
+        Dim DateiNummer As Integer
 
         Try
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -1007,7 +1007,7 @@ Friend Class frmExportieren
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch ex As Exception
-            FileClose(hProg)
+            FileClose(DateiNummer)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             MsgBox("Beim Exportieren von '" & PfadundDatei.Text & "' ist ein Fehler aufgetreten! " & vbCr & vbCr & "Fehler: " & Err.Description, MsgBoxStyle.Critical, "Hinweis")
         End Try
@@ -1022,7 +1022,7 @@ Friend Class frmExportieren
     Private Sub EnumChildrenChm(ByRef n As System.Windows.Forms.TreeNode, ByRef daten As String, ByRef tocdaten As String, ByRef lLevel As Integer, ByVal Verzeichnis As String, ByVal Pfad As String)
 
         Dim index As String = "bme????.htm"
-        Dim hProg As Integer
+        Dim DateiNummer As Integer
         Dim _enum As System.Windows.Forms.TreeNode
         Dim Inhalt As String
 
@@ -1045,10 +1045,10 @@ Friend Class frmExportieren
                     Inhalt = InternalLinkChm(Inhalt)
                     Inhalt = VB.Replace(Inhalt, "\", "/")
 
-                    hProg = FreeFile()
-                    FileOpen(hProg, Pfad & index, OpenMode.Output)
-                    Print(hProg, International(Inhalt))
-                    FileClose(hProg)
+                    DateiNummer = FreeFile()
+                    FileOpen(DateiNummer, Pfad & index, OpenMode.Output)
+                    Print(DateiNummer, International(Inhalt))
+                    FileClose(DateiNummer)
 
                     EnumChildrenChm(_enum, daten, tocdaten, lLevel, Verzeichnis, Pfad)
 
@@ -1066,7 +1066,7 @@ Friend Class frmExportieren
             lLevel = lLevel - 1
 
         Catch ex As Exception
-            FileClose(hProg)
+            FileClose(DateiNummer)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             MsgBox("Beim Exportieren von '" & index & "' ist ein Fehler aufgetreten!" & vbCr & vbCr & "Fehler: " & Err.Description, MsgBoxStyle.Critical, "Hinweis")
         End Try
@@ -1079,7 +1079,7 @@ Friend Class frmExportieren
     ''' </summary>
     Private Sub BmeSpeichern()
 
-        Dim hProg As Integer
+        Dim DateiNummer As Integer
 
         Try
             Dim z As Short
@@ -1106,11 +1106,11 @@ Friend Class frmExportieren
                     EnumChildrenBme(Kapitel, datastream)
                 End If
 
-                hProg = FreeFile()
+                DateiNummer = FreeFile()
 
-                FileOpen(hProg, PfadundDatei.Text, OpenMode.Output)
-                Print(hProg, datastream)
-                FileClose(hProg)
+                FileOpen(DateiNummer, PfadundDatei.Text, OpenMode.Output)
+                Print(DateiNummer, datastream)
+                FileClose(DateiNummer)
 
                 datastream = ""
 
@@ -1121,7 +1121,7 @@ Friend Class frmExportieren
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch ex As Exception
-            FileClose(hProg)
+            FileClose(DateiNummer)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             MsgBox("Beim Exportieren von '" & PfadundDatei.Text & "' ist ein Fehler aufgetreten! " & vbCr & vbCr & "Fehler: " & Err.Description, MsgBoxStyle.Critical, "Hinweis")
         End Try

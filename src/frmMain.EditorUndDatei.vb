@@ -100,7 +100,7 @@ Partial Public Class frmMain
         On Error Resume Next
         Dim id As DHTMLEDLib.DHTMLEDITCMDID
         Dim name As String
-        Dim kam As Object
+        Dim SelRange As Object
 
         If EditorActive = False Then
             ToolStripStatusLabel1.Text = "Drücken Sie F1 um Hilfe zu erhalten."
@@ -121,8 +121,8 @@ Partial Public Class frmMain
                         ' control may.
                         If i = 11 Then
                             If AxDHTMLEdit1.DOM.selection.type = "Text" Then
-                                kam = AxDHTMLEdit1.DOM.selection.createRange()
-                                If InStr(kam.HTMLText, "bookme:{{") = 0 Then
+                                SelRange = AxDHTMLEdit1.DOM.selection.createRange()
+                                If InStr(SelRange.HTMLText, "bookme:{{") = 0 Then
                                     ToolStrip3.Items(name).Enabled = True
                                 Else
                                     ToolStrip3.Items(name).Enabled = False
@@ -270,7 +270,7 @@ Partial Public Class frmMain
         Dim txt As String
         Dim i As Integer
         Dim spr As String = New String(Chr(11), 2)
-        Dim hr As Boolean
+        Dim ErsterSatz As Boolean
         Dim x As Integer
         Dim f As Integer
         Dim laName As String
@@ -339,7 +339,7 @@ Partial Public Class frmMain
             SplitContainer1.SplitterDistance = i
 
             TreeView1.Nodes.Clear()
-            hr = True
+            ErsterSatz = True
             i = 0
             Do
                 ' The marker "!=!" ends the records; the six characters after it name the node to
@@ -381,7 +381,7 @@ Partial Public Class frmMain
 
 
                 MA = sp + 2
-                If hr = False Then
+                If ErsterSatz = False Then
                     ' Parents are searched through the whole tree, so each parent record has to
                     ' come before its children; an unknown parent rejects the whole file. K00000
                     ' stands for the top level, where an entry dropped on empty space is saved.
@@ -403,7 +403,7 @@ Partial Public Class frmMain
                     End If
                 Else
                     ' The first record always becomes the single root node.
-                    hr = False
+                    ErsterSatz = False
                     strt_node = New TreeNode
                     With strt_node
                         .Text = laTitel

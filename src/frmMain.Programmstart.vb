@@ -24,7 +24,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim X As Double
         Dim SW As String
-        Dim ErrCode As Integer
+        Dim DateiNummer As Integer
         Dim i As Int16
         Dim Wert() As String
 
@@ -227,10 +227,10 @@ Partial Public Class frmMain
                         Exit Sub
                     End If
 
-                    ErrCode = FreeFile()
-                    FileOpen(ErrCode, PfadVorlagen & Kapitelvorlage, OpenMode.Input)
-                    SW = InputString(ErrCode, LOF(ErrCode))
-                    FileClose(ErrCode)
+                    DateiNummer = FreeFile()
+                    FileOpen(DateiNummer, PfadVorlagen & Kapitelvorlage, OpenMode.Input)
+                    SW = InputString(DateiNummer, LOF(DateiNummer))
+                    FileClose(DateiNummer)
                     ' Only the first "Kapitel: " is removed, and the placeholders in brackets are
                     ' filled in for an introduction page.
                     SW = Replace(SW, "Kapitel: ", "", 1, 1)
@@ -383,7 +383,7 @@ Partial Public Class frmMain
         'neues Dokument anlegen
         Dim Überschrift As String
         Dim Antwort As Int16
-        Dim ErrCode As Int16
+        Dim DateiNummer As Int16
         Dim SW As String
 
         On Error Resume Next
@@ -442,10 +442,10 @@ Partial Public Class frmMain
                 Exit Sub
             End If
 
-            ErrCode = FreeFile()
-            FileOpen(ErrCode, PfadVorlagen & Kapitelvorlage, OpenMode.Input)
-            SW = InputString(ErrCode, LOF(ErrCode))
-            FileClose(ErrCode)
+            DateiNummer = FreeFile()
+            FileOpen(DateiNummer, PfadVorlagen & Kapitelvorlage, OpenMode.Input)
+            SW = InputString(DateiNummer, LOF(DateiNummer))
+            FileClose(DateiNummer)
             Überschrift = Replace(SW, "Kapitel: ", "", 1, 1)
             Überschrift = Replace(Überschrift, "[Titel]", "Einleitung")
             Überschrift = Replace(Überschrift, "[Datum]", Format(Now, "dddd, d. MMM yyyy"))

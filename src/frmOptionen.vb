@@ -127,8 +127,8 @@ Friend Class frmOptionen
                     ' ZwPfadVorlagen, so a file picked from another folder previews now but is not
                     ' found there next time.
                     .FileName = Replace(.FileName, "/", "\")
-                    Dim Id() As String = Split(.FileName, "\")
-                    Label4.Text = Id(UBound(Id))
+                    Dim Teile() As String = Split(.FileName, "\")
+                    Label4.Text = Teile(UBound(Teile))
                     If Frame2.Text = "Dokument" Then
                         ZwDokVorlage = Label4.Text
                     Else
@@ -236,7 +236,7 @@ Friend Class frmOptionen
 	''' the ListBox1 items.
 	''' </summary>
 	Private Sub ZeigeFelder()
-		Dim Id As Integer
+		Dim DateiNummer As Integer
 		Select Case ListBox1.SelectedIndex
 			Case 0
                 Frame2.Text = ListBox1.SelectedItem.ToString
@@ -377,10 +377,10 @@ Friend Class frmOptionen
 				axDHTMLEdit3.Visible = True
 				If ZwDokVorlage <> "Keine ausgewählt" Then
                     Try
-                        Id = FreeFile()
-                        FileOpen(Id, ZwPfadVorlagen & ZwDokVorlage, OpenMode.Input)
-                        Dim Puffer As String = InputString(Id, LOF(Id))
-                        FileClose(Id)
+                        DateiNummer = FreeFile()
+                        FileOpen(DateiNummer, ZwPfadVorlagen & ZwDokVorlage, OpenMode.Input)
+                        Dim Puffer As String = InputString(DateiNummer, LOF(DateiNummer))
+                        FileClose(DateiNummer)
                         Puffer = Replace(Puffer, "[PfadVorlagen]", ZwPfadVorlagen)
                         axDHTMLEdit3.DocumentHTML = Puffer
                         Do While axDHTMLEdit3.Busy = True
@@ -432,10 +432,10 @@ Friend Class frmOptionen
                 axDHTMLEdit3.Visible = True
                 If ZwKapVorlage <> "Keine ausgewählt" Then
                     Try
-                        Id = FreeFile()
-                        FileOpen(Id, ZwPfadVorlagen & ZwKapVorlage, OpenMode.Input)
-                        Dim Puffer As String = InputString(Id, LOF(Id))
-                        FileClose(Id)
+                        DateiNummer = FreeFile()
+                        FileOpen(DateiNummer, ZwPfadVorlagen & ZwKapVorlage, OpenMode.Input)
+                        Dim Puffer As String = InputString(DateiNummer, LOF(DateiNummer))
+                        FileClose(DateiNummer)
                         Puffer = Replace(Puffer, "[PfadVorlagen]", ZwPfadVorlagen)
                         axDHTMLEdit3.DocumentHTML = Puffer
                         Do While axDHTMLEdit3.Busy = True
