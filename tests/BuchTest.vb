@@ -1,4 +1,4 @@
-''' <summary>The tree jobs: new book, new entries, rename, delete, copy, move, sort, history.</summary>
+''' <summary>The tree: new book, new entries, rename, delete, copy, move, sort, history.</summary>
 <Collection("BookME")>
 Public Class BuchTest
     Private Shared Function Baum() As String
@@ -10,7 +10,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job02_Neues_Buch_fragt_nach_Aenderungen()
+    Public Sub Neues_Buch_fragt_nach_Aenderungen()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -24,7 +24,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job06_Kapitel_und_Dokument_aus_der_Vorlage()
+    Public Sub Kapitel_und_Dokument_aus_der_Vorlage()
         Ui(Sub()
                NeuesBuch()
                Haupt.KapitelToolStripMenuItem.PerformClick()
@@ -41,7 +41,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job07_Umbenennen_ersetzt_den_Platzhalter()
+    Public Sub Umbenennen_ersetzt_den_Platzhalter()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -55,7 +55,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job08_Kapitel_mit_Dokumenten_loeschen_und_Schluessel_wiederverwenden()
+    Public Sub Kapitel_mit_Dokumenten_loeschen_und_Schluessel_wiederverwenden()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -76,7 +76,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job09_Eintrag_kopieren_und_einfuegen()
+    Public Sub Eintrag_kopieren_und_einfuegen()
         ' Wie nach dem Start ist noch nichts kopiert: Einfügen fügt nichts ein.
         For Each Feld In {"NodeKopie", "NodeRText"}
             GetType(frmMain).GetField(Feld, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Haupt, Nothing)
@@ -102,7 +102,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job10_Nach_oben_und_unten_verschieben()
+    Public Sub Nach_oben_und_unten_verschieben()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -123,7 +123,7 @@ Public Class BuchTest
 
     ''' <summary>Ctrl+drag with the real mouse and keyboard, as Mono hands them to the drag events.</summary>
     <Fact>
-    Public Sub Job10_Strg_Ziehen_mit_der_Maus()
+    Public Sub Strg_Ziehen_mit_der_Maus()
         Dim Ziehen = Sub(Name As String, Ziel As String)
                          Dim p = Ui(Function() {Name, Ziel}.Select(Function(n)
                                                                       Dim b = If(n = "", New Drawing.Rectangle(0, Haupt.TreeView1.ClientSize.Height - 30, 0, 20), Haupt.TreeView1.Nodes.Find(n, True)(0).Bounds)
@@ -172,7 +172,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job11_Sortieren_Erweitern_Reduzieren()
+    Public Sub Sortieren_Erweitern_Reduzieren()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -192,7 +192,7 @@ Public Class BuchTest
     End Sub
 
     <Fact>
-    Public Sub Job12_Anzeigen_Zurueck_Vorwaerts()
+    Public Sub Anzeigen_Zurueck_Vorwaerts()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()

@@ -25,7 +25,7 @@ Public Class DateiTest
     End Function
 
     <Fact>
-    Public Sub Job04_Speichern_unter_und_Speichern()
+    Public Sub Speichern_unter_und_Speichern()
         Buch()
         Tun(Sub() Haupt.SpeichernUnterToolStripMenuItem.PerformClick(), Datei(Ordner & "Mein Buch.bme"))
         Assert.Equal("BookME - [Mein Buch.bme]", Ui(Function() Haupt.Text))
@@ -41,7 +41,7 @@ Public Class DateiTest
     End Sub
 
     <Fact>
-    Public Sub Job04_Automatisch_speichern_nur_mit_Dateinamen()
+    Public Sub Automatisch_speichern_nur_mit_Dateinamen()
         Ui(Sub()
                NeuesBuch()
                SaveIt = True
@@ -57,7 +57,7 @@ Public Class DateiTest
     End Sub
 
     <Fact>
-    Public Sub Job03_Oeffnen_mit_Sicherungskopie_und_Lesezeichen()
+    Public Sub Oeffnen_mit_Sicherungskopie_und_Lesezeichen()
         Buch()
         Ui(Sub() DateiSpeichern(Ordner & "Buch.bme"))
         Ui(Sub() NeuesBuch())
@@ -69,7 +69,7 @@ Public Class DateiTest
     End Sub
 
     <Fact>
-    Public Sub Job05_Passwort_setzen_und_entfernen()
+    Public Sub Passwort_setzen_und_entfernen()
         Buch()
         Tun(Sub() Haupt.PasswortToolStripMenuItem.PerformClick(), Passwort("geheim"))
         Assert.True(SaveIt)
@@ -82,7 +82,7 @@ Public Class DateiTest
     End Sub
 
     <Fact>
-    Public Sub Job03_Passwort_falsch_dann_Abbruch_dann_richtig()
+    Public Sub Passwort_falsch_dann_Abbruch_dann_richtig()
         Buch()
         Tun(Sub() Haupt.PasswortToolStripMenuItem.PerformClick(), Passwort("geheim"))
         Ui(Sub()

@@ -2,7 +2,7 @@
 <Collection("BookME")>
 Public Class DialogTest
     <Fact>
-    Public Sub Job29_Tipp_des_Tages_aus_BookME_tip()
+    Public Sub Tipp_des_Tages_aus_BookME_tip()
         Dim Tipps = IO.File.ReadAllLines(Programmordner & "/BookME.tip")
         Dim Gezeigt As String = ""
         Tun(Sub() Haupt.TippDesTagesToolStripMenuItem.PerformClick(),
@@ -14,7 +14,7 @@ Public Class DialogTest
     End Sub
 
     <Fact>
-    Public Sub Job28_Vorlage_ueber_einen_Pfad_mit_Schraegstrichen()
+    Public Sub Vorlage_ueber_einen_Pfad_mit_Schraegstrichen()
         Dim Vorlage = Eigene & "Formatvorlagen/Meine Vorlage.htm"
         IO.File.WriteAllText(Vorlage, "<html><body><h1>Kapitel: [Titel]</h1></body></html>")
         Dim Alt = Kapitelvorlage
@@ -48,7 +48,7 @@ Public Class DialogTest
     End Sub
 
     <Fact>
-    Public Sub Job29_Info_zeigt_Version()
+    Public Sub Info_zeigt_Version()
         Dim Version As String = ""
         Tun(Sub() Haupt.InfoToolStripMenuItem.PerformClick(),
             Sub(f)
@@ -58,9 +58,9 @@ Public Class DialogTest
         Assert.Equal("Version " & Ui(Function() WindowsApplication1.My.MyProject.Application.Info.Version.ToString()), Version)
     End Sub
 
-    ''' <summary>Help, BookME im Web and a hyperlink reach the system's opener (jobs 29, 16).</summary>
+    ''' <summary>Help, BookME im Web and a hyperlink reach the system's opener.</summary>
     <Fact>
-    Public Sub Job29_Hilfe_Web_und_Hyperlink_ueber_xdg_open()
+    Public Sub Hilfe_Web_und_Hyperlink_ueber_xdg_open()
         Dim Ordner = IO.Path.GetTempPath() & "Pfad" & Guid.NewGuid().ToString("N")
         IO.Directory.CreateDirectory(Ordner)
         IO.File.WriteAllText(Ordner & "/xdg-open", "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & Ordner & "/Aufrufe""" & vbLf)
@@ -89,7 +89,7 @@ Public Class DialogTest
 
     ''' <summary>Prints into the CUPS queue that stands in for the printer; cups-pdf writes to ~/PDF of the user.</summary>
     <Fact>
-    Public Sub Job25_Drucken_und_Seite_einrichten()
+    Public Sub Drucken_und_Seite_einrichten()
         Dim Heim = Process.Start(New ProcessStartInfo("sh", "-c ""getent passwd $(id -un) | cut -d: -f6""") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Trim()
         IO.Directory.CreateDirectory(Heim & "/PDF")
         Dim Vorher = IO.Directory.GetFiles(Heim & "/PDF")
@@ -149,7 +149,7 @@ Public Class DialogTest
     End Sub
 
     <Fact>
-    Public Sub Job26_Eigenschaften_zaehlen_Kapitel_und_Dokumente()
+    Public Sub Eigenschaften_zaehlen_Kapitel_und_Dokumente()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -165,7 +165,7 @@ Public Class DialogTest
     End Sub
 
     <Fact>
-    Public Sub Job27_Tabellenraender_Details_und_Fensteransichten()
+    Public Sub Tabellenraender_Details_und_Fensteransichten()
         Ui(Sub()
                Haupt.TabellenränderToolStripMenuItem.PerformClick()
                Haupt.DokumentendetailsToolStripMenuItem.PerformClick()
@@ -182,7 +182,7 @@ Public Class DialogTest
     End Sub
 
     <Fact>
-    Public Sub Job30_Beenden_fragt_nach_Aenderungen_und_schreibt_cfg()
+    Public Sub Beenden_fragt_nach_Aenderungen_und_schreibt_cfg()
         Dim Schliessen = Function() As Boolean
                              Dim e As New ComponentModel.CancelEventArgs
                              Ausloesen(Haupt, "OnClosing", e)

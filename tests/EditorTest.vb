@@ -1,4 +1,4 @@
-''' <summary>The editing jobs 13 to 21, through frmMain's handlers and the editor's events.</summary>
+''' <summary>Editing the page, through frmMain's handlers and the editor's events.</summary>
 <Collection("BookME")>
 Public Class EditorTest
 
@@ -11,7 +11,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job13_Seite_bearbeiten_und_mit_F5_speichern()
+    Public Sub Seite_bearbeiten_und_mit_F5_speichern()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -93,7 +93,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job14_Fett_und_Schriftgroesse()
+    Public Sub Fett_und_Schriftgroesse()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -123,7 +123,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job15_Ausschneiden_Einfuegen_Rueckgaengig()
+    Public Sub Ausschneiden_Einfuegen_Rueckgaengig()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -172,7 +172,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job16_Hyperlink_einfuegen_aendern_entfernen()
+    Public Sub Hyperlink_einfuegen_aendern_entfernen()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -201,7 +201,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job17_Interner_Hyperlink_kopieren_einfuegen_folgen()
+    Public Sub Interner_Hyperlink_kopieren_einfuegen_folgen()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewCap.PerformClick()
@@ -223,7 +223,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job18_Bild_aus_Datei()
+    Public Sub Bild_aus_Datei()
         Dim Bild = IO.Path.GetTempFileName() & ".png"
         Using b As New Drawing.Bitmap(4, 4)
             b.Save(Bild, Drawing.Imaging.ImageFormat.Png)
@@ -265,7 +265,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job19_Tabelle_einfuegen_und_Zeile_anfuegen()
+    Public Sub Tabelle_einfuegen_und_Zeile_anfuegen()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -294,7 +294,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job20_Horizontale_Linie()
+    Public Sub Horizontale_Linie()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -305,7 +305,7 @@ Public Class EditorTest
     End Sub
 
     <Fact>
-    Public Sub Job21_Suchen_und_Ersetzen()
+    Public Sub Suchen_und_Ersetzen()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -361,11 +361,11 @@ Public Class EditorTest
     End Sub
 End Class
 
-''' <summary>The background colour and picture of the unjoined handlers (jobs 14, 18).</summary>
+''' <summary>The background colour of a selection and the background picture of the page.</summary>
 <Collection("BookME")>
 Public Class HintergrundTest
     <Fact>
-    Public Sub Job14_Hintergrundfarbe_der_Auswahl()
+    Public Sub Hintergrundfarbe_der_Auswahl()
         Ui(Sub()
                NeuesBuch()
                Bearbeiten()
@@ -376,7 +376,7 @@ Public Class HintergrundTest
     End Sub
 
     <Fact>
-    Public Sub Job18_Hintergrundbild_der_Seite()
+    Public Sub Hintergrundbild_der_Seite()
         Dim Bild = Eigene & "Bilder/Hintergrund.png"
         Using b As New Drawing.Bitmap(2, 2)
             b.Save(Bild, Drawing.Imaging.ImageFormat.Png)

@@ -1,6 +1,6 @@
 Imports System.Net
 
-''' <summary>Jobs 23 and 24: import an HTML page, export through the wizard.</summary>
+''' <summary>Import an HTML page, export through the wizard.</summary>
 <Collection("BookME")>
 Public Class ExportTest
     Private ReadOnly Ordner As String = IO.Path.GetTempPath() & "Export" & Guid.NewGuid().ToString("N")
@@ -44,7 +44,7 @@ Public Class ExportTest
     End Sub
 
     <Fact>
-    Public Sub Job24_BME_Zweig_wieder_geoeffnet()
+    Public Sub BME_Zweig_wieder_geoeffnet()
         Buch()
         Exportieren(2, 0, Ordner & "/Zweig.bme")
         Assert.True(Ui(Function() Haupt.Enabled))
@@ -55,7 +55,7 @@ Public Class ExportTest
     End Sub
 
     <Fact>
-    Public Sub Job24_HTM_alles_mit_Inhaltsverzeichnis()
+    Public Sub HTM_alles_mit_Inhaltsverzeichnis()
         Buch()
         ' Die oberste Seite liegt neben dem Ordner: ihre Bilder und internen Links zeigen in ihn hinein.
         Ui(Sub() RText(1) = RText(1).Replace("&nbsp;", "<img src=""" & Bild.Replace("/", "\") & """> <a href=""bookme:{{0003}}"">zum Dokument</a>"))
@@ -77,7 +77,7 @@ Public Class ExportTest
     End Sub
 
     <Fact>
-    Public Sub Job24_TXT_Eintrag()
+    Public Sub TXT_Eintrag()
         Buch()
         Ui(Sub() Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0).Nodes(0).Nodes(0))
         Exportieren(1, 2, Ordner & "/Eintrag")
@@ -87,7 +87,7 @@ Public Class ExportTest
     End Sub
 
     <Fact>
-    Public Sub Job24_CHM_alles_mit_dem_Compiler_aus_stubs()
+    Public Sub CHM_alles_mit_dem_Compiler_aus_stubs()
         Buch()
         ' Ein Ordner mit dem Namen des Ziels bleibt, wie er war: der Export arbeitet in einem eigenen.
         IO.Directory.CreateDirectory(Ordner & "/Hilfe")
@@ -103,7 +103,7 @@ Public Class ExportTest
     End Sub
 
     <Fact>
-    Public Sub Job24_MHT_Eintrag_mit_Bild()
+    Public Sub MHT_Eintrag_mit_Bild()
         Buch()
         Ui(Sub() Haupt.TreeView1.SelectedNode = Haupt.TreeView1.Nodes(0).Nodes(0))
         Exportieren(1, 4, Ordner & "/Seite.mht")
@@ -115,7 +115,7 @@ Public Class ExportTest
     End Sub
 
     <Fact>
-    Public Sub Job23_Import_holt_Bilder_von_der_Web_Adresse()
+    Public Sub Import_holt_Bilder_von_der_Web_Adresse()
         Dim Port = 18000 + New Random().Next(1000)
         Dim Server As New HttpListener
         Server.Prefixes.Add("http://127.0.0.1:" & Port & "/")

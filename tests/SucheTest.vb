@@ -1,8 +1,8 @@
-''' <summary>Job 22: the search over all entries.</summary>
+''' <summary>The search over all entries.</summary>
 <Collection("BookME")>
 Public Class SucheTest
     <Fact>
-    Public Sub Job22_Gross_Kleinschreibung_und_Treffer_oeffnen()
+    Public Sub Gross_Kleinschreibung_und_Treffer_oeffnen()
         Ui(Sub()
                NeuesBuch()
                Haupt.ToolStripButtonNewDoc.PerformClick()
